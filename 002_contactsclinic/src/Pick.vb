@@ -1,0 +1,174 @@
+Option Compare Text
+Imports VB = Microsoft.VisualBasic
+Imports Outlook = Microsoft.Office.Interop.Outlook
+
+Public Class Pick
+    Public Enum enuItemType
+        olMailItem = 0
+        All = 1
+        olContactItem = 2
+    End Enum
+    Dim mImageKey As String
+    Dim mbolOmitRootFolders As Boolean
+    Dim enuItemIndex As enuItemType
+
+    Private Sub lblCancel_Click(sender As Object, e As EventArgs) Handles lblCancel.Click
+        lblOk.Tag = ""
+        Hide()
+    End Sub
+
+    Public Sub LoadOutlookFolders(pItemType As enuItemType, pTitle As String, pbolOmitRootFolders As Boolean)
+        Try
+
+            Cursor = Cursors.WaitCursor
+            lblTitle.Text = pTitle
+            mbolOmitRootFolders = pbolOmitRootFolders
+            lblOk.Tag = ""
+            trvFolders.Nodes.Clear()
+            enuItemIndex = pItemType
+
+            If pItemType = enuItemType.olContactItem Then
+                mImageKey = "CONTACT"
+            Else
+                mImageKey = "DEFAULT"
+            End If
+
+            Dim olmap As Outlook.MAPIFolder
+            Dim trv As TreeNode
+            For Each olmap In olNs.Folders
+                Try
+                    trv = trvFolders.Nodes.Add(olmap.EntryID, (olmap.Name))
+                    ' "R" marks a store root so Ok can refuse it when roots are omitted.
+                    trv.Tag = "R"
+                    ' ImageKey carries the EntryID so child nodes can be matched to their folder
+                    ' later.
+                    trv.ImageKey = olmap.EntryID
+                    trv.Expand()
+                    trv = Nothing
+                    LoadOutlookSubFolders(olmap)
+
+                Catch ex As Exception
+                    ' A failing store is logged and skipped, and the remaining stores still load.
+                    Log.LogData((olmap.Name))
+                    Log.LogData(ex)
+                End Try
+            Next
+
+            Cursor = Cursors.Default
+        Catch ex As Exception
+            Log.LogData(ex)
+        End Try
+    End Sub
+
+    Private Sub LoadOutlookSubFolders(pOlmap As Outlook.MAPIFolder)
+        Try
+            Dim olmap As Outlook.MAPIFolder
+            Dim trv As TreeNode = Nothing
+
+            For Each olmap In pOlmap.Folders
+                ' Compared directly with Outlook's DefaultItemType, so enuItemType values 0 and 2
+                ' must stay equal to Outlook's olMailItem and olContactItem.
+                If olmap.DefaultItemType = enuItemIndex Then
+                    If olmap.Name.ToLower().Contains("cache") OrElse InvalidFolders.Contains(olmap.Name.ToLower()) Then
+                        '' not to be loaded in list folders 
+                        Continue For
+                    End If
+                    If olmap.Name.ToLower.Contains("}") Then
+                        Continue For
+                    End If
+
+                    Dim tvnNodes As TreeNode()
+                    ' Only store roots are keyed, so this finds pOlmap's node only when pOlmap is
+                    ' a store.
+                    tvnNodes = trvFolders.Nodes.Find(pOlmap.EntryID, True)
+
+                    trv = New TreeNode(olmap.Name)
+                    trv.ForeColor = Color.FromArgb(0, 51, 153)
+                    trv.ImageKey = olmap.EntryID
+
+                    trv.Expand()
+                    trv.ExpandAll()
+                    If tvnNodes.Length > 0 Then
+
+                        tvnNodes(0).Nodes.Add(trv)
+                        tvnNodes(0).ForeColor = Color.FromArgb(0, 51, 153)
+
+                    End If
+                    If olmap.Folders.Count > 0 Then
+                        LoadOutlookSubFolderss(olmap, pOlmap.EntryID)
+                    End If
+                End If
+            Next
+        Catch ex As Exception
+            Log.LogData(ex)
+        End Try
+    End Sub
+    ''' <summary>
+    ''' Does not recurse, so the tree shows at most two folder levels below each store.
+    ''' </summary>
+    Private Sub LoadOutlookSubFolderss(pOlmap As Outlook.MAPIFolder, parentId As String)
+        Try
+            Dim olmap As Outlook.MAPIFolder
+            Dim trv As TreeNode = Nothing
+            Dim trvChild As TreeNode = Nothing
+
+            Dim nodes As TreeNode()
+            ' Nodes.Find matches only node keys, and only store roots get one (the EntryID), so
+            ' this finds the store. The loop then picks the child whose ImageKey holds pOlmap's
+            ' EntryID. If none matches, nodes(0) stays the store and these folders go under it.
+            nodes = trvFolders.Nodes.Find(parentId, True)
+            If nodes.Length > 0 Then
+                ' Find the child node within this root node
+                For Each trvChild In nodes(0).Nodes
+                    If trvChild.ImageKey = pOlmap.EntryID Then
+                        nodes(0) = trvChild
+                    End If
+                Next
+            End If
+
+            For Each olmap In pOlmap.Folders
+                If olmap.DefaultItemType = enuItemIndex Then
+                    If olmap.Name.ToLower().Contains("cache") OrElse InvalidFolders.Contains(olmap.Name.ToLower()) Then
+                        '' not to be loaded in list folders 
+                        Continue For
+                    End If
+                    If olmap.Name.ToLower.Contains("}") Then
+                        Continue For
+                    End If
+                    trv = New TreeNode(olmap.Name)
+                    trv.ForeColor = Color.FromArgb(0, 51, 153)
+                    trv.ImageKey = olmap.EntryID
+                    trv.Expand()
+                    trv.ExpandAll()
+                    If nodes.Length > 0 Then
+                        nodes(0).Nodes.Add(trv)
+                        nodes(0).ForeColor = Color.FromArgb(0, 51, 153)
+                    End If
+                End If
+            Next
+        Catch ex As Exception
+            Log.LogData(ex)
+        End Try
+    End Sub
+
+    Private Sub lblOk_Click(sender As Object, e As EventArgs) Handles lblOk.Click
+        Try
+            If mbolOmitRootFolders Then
+                ' Subfolder nodes have no Tag, which compares as an empty string and so passes.
+                If trvFolders.SelectedNode Is Nothing OrElse trvFolders.SelectedNode.Tag = "R" Then
+                    MessageBox.Show("Please select a valid folder.", PRODUCT_NAME)
+                    Return
+                End If
+            End If
+
+            ' The caller reads Tag: "1" means a folder was picked, and "" means cancelled. Hide
+            ' keeps the form alive so this can be read.
+            lblOk.Tag = "1"
+            Hide()
+
+        Catch ex As Exception
+            Log.LogData(ex)
+        End Try
+    End Sub
+
+End Class
