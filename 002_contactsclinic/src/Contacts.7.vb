@@ -343,7 +343,7 @@ Partial Public Class Contacts
             pPrgBar.Value = 0
             ' Only top-level nodes are handled here. Nested folders go through
             ' FillScannedListVieww so that cc, the progress bar and precontacts carry over.
-            For Int = 0 To trvFolders.Nodes.Count - 1
+            For Int As Integer = 0 To trvFolders.Nodes.Count - 1
                 If (trvFolders.Nodes(Int).Checked) AndAlso (trvFolders.Nodes(Int).ImageKey <> "") Then
                     folder = olNs.GetFolderFromID(trvFolders.Nodes(Int).ImageKey)
                     contactcoll = folder.Items.OfType(Of Outlook.ContactItem)()

@@ -7,7 +7,7 @@ Imports System.Net.Mail
 Imports Microsoft.Office.Core
 Imports System.IO
 Imports System.Windows.Forms
-Module ModCommon
+Public Module ModCommon
   Public mItemEntryId As String
 
   Enum enuItemType

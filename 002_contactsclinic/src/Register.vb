@@ -188,7 +188,7 @@ Public Class Register
     Private Sub LinkLabel1_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles lbllink.LinkClicked
 
         Try
-            Process.Start("http://www.zenvotia.example")
+            System.Diagnostics.Process.Start("http://www.zenvotia.example")
         Catch ex As Exception
             Log.LogData(ex)
             Return
@@ -198,7 +198,7 @@ Public Class Register
     Private Sub lblImageLink_Click(sender As Object, e As EventArgs) Handles lblImageLink.Click
 
         Try
-            Process.Start(ourUrl)
+            System.Diagnostics.Process.Start(ourUrl)
         Catch ex As Exception
             Log.LogData(ex)
             Return

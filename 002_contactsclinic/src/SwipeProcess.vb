@@ -52,7 +52,7 @@ Public Class SwipeProcess
                 ' Outside the add-in host, reuse a running Outlook if there is one, otherwise
                 ' start a new instance.
                 If ThisAddIn.Instance Is Nothing Then
-                    If Process.GetProcessesByName("OUTLOOK").Count > 0 Then
+                    If System.Diagnostics.Process.GetProcessesByName("OUTLOOK").Count > 0 Then
                         ModCommon.olApp = DirectCast(Marshal.GetActiveObject("Outlook.Application"), Microsoft.Office.Interop.Outlook.Application)
                     End If
 

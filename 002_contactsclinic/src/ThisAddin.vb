@@ -59,6 +59,24 @@ Public NotInheritable Class ThisAddIn
     Dim McolMails As New Collection
     Dim McolContacts As New Collection
     Dim frmEmailId As New Emailid
+    Friend Shared _instance As ThisAddIn
+    Private frmprocess As Process
+    Private frmSwipeProcess As SwipeProcess
+    Private frmSMTPSettings As SMTPSettings
+    Private frmInvalidMails As InvalidMails
+    Private frmBackup As Backup
+    Private frmAssistant As Assistant
+    Private frmMassImport As Import
+    Private Olbar As CommandBar
+    Private OloptionsPopup As CommandBarPopup
+    Private OlMenuBar As CommandBar
+    Private OlMenu As CommandBarPopup
+    Private MOlSwipePopup As CommandBarPopup
+    Private olNewContacts As Items
+    Private OlInsp As Inspector
+    Private MBOLSPLASH As Boolean
+    Public mobjProcessUpdateForm As Process
+    Public mobjUndeliverProcessForm As Process
 
     Public Shared ReadOnly Property Instance() As ThisAddIn
         Get
@@ -189,6 +207,88 @@ Public NotInheritable Class ThisAddIn
         End Try
 
     End Sub
+    ''' <summary>
+    ''' Builds the toolbar and the menu, attaches each button to its handler, and brings back the
+    ''' toolbar settings, the trial status and the contacts cache.
+    ''' </summary>
+    Private Sub AddCommandButton()
+        Try
+            OlExp = Application.ActiveExplorer()
+            AddHandler OlExp.FolderSwitch, AddressOf olExp_FolderSwitch
+            AddHandler OlExp.SelectionChange, AddressOf CurrentExplorer_Event
+            AddHandler OlExp.Close, AddressOf OlExp_Close
+            gUpdaterCollection = New Collection
+
+            Olbar = OlExp.CommandBars.Add(PRODUCT_NAME, MsoBarPosition.msoBarTop, False, True)
+            OlUpdateForm = AddButton(Olbar.Controls, "Update Form", AddressOf OlUpdateForm_Click)
+            OlProcessUpdate = AddButton(Olbar.Controls, "Process Updates", AddressOf OlProcessUpdate_Click)
+            OlProcessUndeliverd = AddButton(Olbar.Controls, "Process Bounced Mails", AddressOf OlProcessUndeliverd_Click)
+            OlSwipeSelected = AddButton(Olbar.Controls, "Swipe Mails", AddressOf OlSwipeSelected_Click)
+            OlSwipeFolder = AddButton(Olbar.Controls, "Swipe Folder", AddressOf OlSwipeFolder_Click)
+            OloptionsPopup = Olbar.Controls.Add(MsoControlType.msoControlPopup)
+            OloptionsPopup.Caption = "Options"
+            Oloptions = AddButton(OloptionsPopup.Controls, "Options", AddressOf btnOptions_Click)
+            OlSMTPSettings = AddButton(OloptionsPopup.Controls, "SMTP Settings", AddressOf btnSMTPSettings_Click)
+            OlBackupContacts = AddButton(OloptionsPopup.Controls, "Backup Contacts", AddressOf btnBackup_Click)
+            OlImport = AddButton(OloptionsPopup.Controls, "Import", AddressOf btnImport_Click)
+            OlContactsMaintenance = AddButton(OloptionsPopup.Controls, "Contacts Maintenance", AddressOf btnContactsMaintenance_Click)
+            OlSearchInvalidEmails = AddButton(OloptionsPopup.Controls, "Search Invalid Emails", AddressOf btnSearchInvalidEmails_Click)
+            OlAbout = AddButton(OloptionsPopup.Controls, "About", AddressOf btnAboutUs_Click)
+            OlRegister = AddButton(OloptionsPopup.Controls, "Register", AddressOf btnRegister_Click)
+            OlHelp = AddButton(OloptionsPopup.Controls, "Help", AddressOf btnHelp_Click)
+            OlSupport = AddButton(OloptionsPopup.Controls, "Support", AddressOf OlSupport_Click)
+            OlFlashScreen = AddButton(Olbar.Controls, "Basic Features", AddressOf OlFlashScreen_Click)
+            OlClinicStatus1 = AddButton(Olbar.Controls, "", Sub(c As CommandBarButton, ByRef d As Boolean) OlClinicStatus1_Click(c, d))
+            OlClinicStatus = OlClinicStatus1
+
+            OlMenuBar = OlExp.CommandBars.ActiveMenuBar
+            OlMenu = OlMenuBar.Controls.Add(MsoControlType.msoControlPopup)
+            OlMenu.Caption = PRODUCT_NAME
+            MOlUpdateForm = AddButton(OlMenu.Controls, "Update Form", AddressOf UpdateForm_Click)
+            MOlProcessUpdates = AddButton(OlMenu.Controls, "Process Updates", AddressOf OlProcessUpdate_Click)
+            MOlProcessUndelivered = AddButton(OlMenu.Controls, "Process Bounced Mails", AddressOf OlProcessUndeliverd_Click)
+            MOlSwipePopup = OlMenu.Controls.Add(MsoControlType.msoControlPopup)
+            MOlSwipePopup.Caption = "Swipe"
+            MOlSwipeSelected = AddButton(MOlSwipePopup.Controls, "Swipe Mails", AddressOf OlSwipeSelected_Click)
+            MOlSwipeFolder = AddButton(MOlSwipePopup.Controls, "Swipe Folder", AddressOf OlSwipeFolder_Click)
+            MOlOptions = AddButton(OlMenu.Controls, "Options", AddressOf btnOptions_Click)
+            MOlSMTPSettings = AddButton(OlMenu.Controls, "SMTP Settings", AddressOf btnSMTPSettings_Click)
+            MOlBackupContacts = AddButton(OlMenu.Controls, "Backup Contacts", AddressOf btnBackup_Click)
+            MOlImport = AddButton(OlMenu.Controls, "Import", AddressOf btnImport_Click)
+            MOlContactsMaintenance = AddButton(OlMenu.Controls, "Contacts Maintenance", AddressOf MOlContactsMaintenance_Click)
+            MOlSearchInvalidEmails = AddButton(OlMenu.Controls, "Search Invalid Emails", AddressOf btnSearchInvalidEmails_Click)
+            MOlAbout = AddButton(OlMenu.Controls, "About", AddressOf btnAboutUs_Click)
+            MOlRegister = AddButton(OlMenu.Controls, "Register", AddressOf btnRegister_Click)
+            MOlHelp = AddButton(OlMenu.Controls, "Help", AddressOf MOlHelp_Click)
+            MOlSupport = AddButton(OlMenu.Controls, "Support", AddressOf OlSupport_Click)
+
+            Getdetails()
+            ApplyToolbarSettings(Olbar)
+            ShowToolButtons()
+            setCurrentStatus(Not GBOLEXPIRED)
+            CheckCache()
+            If GBOLEXPIRED Then
+                OlClinicStatus.Caption = PRODUCT_NAME & " - Trial Expired"
+            ElseIf GBOLTRL Then
+                BlinkStatus(GINTDAYS & " days Remaining...")
+            End If
+            If MBOLSPLASH AndAlso ConfigOpt.GetOption("Flash", "1") <> "0" Then
+                Dim fwelcome As New Welcome()
+                fwelcome.Show()
+            End If
+        Catch ex As System.Exception
+            Log.LogData(ex)
+        End Try
+    End Sub
+
+    Private Function AddButton(ByVal pControls As CommandBarControls, ByVal pCaption As String, ByVal pHandler As _CommandBarButtonEvents_ClickEventHandler) As CommandBarButton
+        Dim btn As CommandBarButton = pControls.Add(MsoControlType.msoControlButton)
+        btn.Caption = pCaption
+        btn.Style = MsoButtonStyle.msoButtonCaption
+        AddHandler btn.Click, pHandler
+        Return btn
+    End Function
+
     ''' <summary>
     ''' Records the EntryID of the first selected item, but only for mail and contact items. For
     ''' other items mItemEntryId keeps its earlier value. Selection is 1-based.
@@ -912,7 +1012,7 @@ L0:
 
 
     Private Sub MOlUpdateForm_Click(ByVal Ctrl As Microsoft.Office.Core.CommandBarButton, ByVal CancelDefault As Boolean)
-
+        OlUpdateForm_Click(Ctrl, CancelDefault)
     End Sub
 
     ''' <summary>
@@ -957,15 +1057,15 @@ L0:
     End Sub
 
     Public Sub btnRegister_Click(ByVal buttonControl As Microsoft.Office.Core.CommandBarButton, ByRef Cancel As Boolean)
-
+        OlAbout_Click(buttonControl, Cancel)
     End Sub
 
     Public Sub btnHelp_Click(ByVal buttonControl As Microsoft.Office.Core.CommandBarButton, ByRef Cancel As Boolean)
-
+        OlHelp_Click(buttonControl, Cancel)
     End Sub
 
     Public Sub btnSupport_Click(ByVal buttonControl As Microsoft.Office.Core.CommandBarButton, ByRef Cancel As Boolean)
-
+        OlSupport_Click(buttonControl, Cancel)
     End Sub
 
     Private Sub ThisAddIn_Shutdown() Handles Me.Shutdown

@@ -653,7 +653,7 @@ Public Class Update
 
     Private Sub lblPurchase_Click(sender As Object, e As EventArgs) Handles lblPurchase.Click
         Try
-            Process.Start("http://www.contactsvendor.example/contactsclinic")
+            System.Diagnostics.Process.Start("http://www.contactsvendor.example/contactsclinic")
             pnlTrial.Visible = False
         Catch ex As Exception
             Log.LogData(ex)
