@@ -64,7 +64,7 @@ Partial Public Class Contacts
 
                 ' Items without both '@' and '.' still advance the progress but are neither sent
                 ' nor counted in lSentCount.
-                If (InStr(activesend, "@", 1) > 0) And (InStr(activesend, ".", 1) > 0) Then
+                If (InStr(activesend, "@", CompareMethod.Text) > 0) And (InStr(activesend, ".", CompareMethod.Text) > 0) Then
 
                     Dim pBody As String
                     strSubject = ReplaceFields(tsubject, cboEntryId.Items.Item(CInt(len)).ToString, True)

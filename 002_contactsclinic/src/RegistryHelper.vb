@@ -31,7 +31,7 @@ Public NotInheritable Class RegistryHelper
             If version = "" Then version = CStr(Registry.GetValue("HKEY_LOCAL_MACHINE\" & IE_KEY, "Version", ""))
             IE_VERSION = CShort(Val(version))
             If IE_VERSION = 0 Then Exit Sub
-            Dim exeName As String = IO.Path.GetFileName(Process.GetCurrentProcess().MainModule.FileName)
+            Dim exeName As String = IO.Path.GetFileName(System.Diagnostics.Process.GetCurrentProcess().MainModule.FileName)
             Registry.SetValue("HKEY_CURRENT_USER\" & IE_KEY & "\Main\FeatureControl\FEATURE_BROWSER_EMULATION", exeName, IE_VERSION * 1000, RegistryValueKind.DWord)
         Catch ex As Exception
             Log.LogData(ex)
