@@ -193,7 +193,7 @@ Public NotInheritable Class ThisAddIn
                 ' DateDiff with "d" counts calendar-day boundaries and ignores the time of day.
                 ' For example, first run on day 0 and a start on day 25 give 5, and a start on day
                 ' 30 gives 0.
-                GINTDAYS = DateDiff("d", Now, CDate(strFawoms).AddDays(30))
+                GINTDAYS = DateDiff("d", Today, CDate(strFawoms).Date.AddDays(30))
                 ' Zero or fewer days left means expired, so day 29 is the last usable day.
                 If Val(GINTDAYS) <= 0 Then
                     GBOLEXPIRED = True
