@@ -11,11 +11,19 @@ Public Class AddInHost
     Public ReadOnly App As Outlook.Application
     Public ReadOnly AddIn As ThisAddIn
     Public ReadOnly MailboxPath As String
+    Private Shared mLast As AddInHost
 
     ''' <summary>A fresh mailbox (pMailboxXml, or a default one), empty options unless pOptions
     ''' names some, then the add-in's start.</summary>
     Public Sub New(Optional ByVal pMailboxXml As String = Nothing, Optional ByVal pOptions As Dictionary(Of String, String) = Nothing)
         CloseForms()
+        ' The previous test's add-in goes, as when its Outlook closed: its status blink stops too.
+        If mLast IsNot Nothing Then
+            mLast.App.ActiveExplorer().RaiseClose()
+            mLast.AddIn.Stop()
+            DirectCast(GetType(ThisAddIn).GetField("TmrBlink", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(mLast.AddIn), Timer).Stop()
+        End If
+        mLast = Me
         Dim dir As String = Path.Combine(Path.GetTempPath(), "cc-test-" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(dir)
         MailboxPath = Path.Combine(dir, "mailbox.xml")
@@ -32,6 +40,9 @@ Public Class AddInHost
             Next
             ConfigOpt.Store()
         End If
+        ' What a new process starts with.
+        GBOLEXPIRED = False : GBOLTRL = False : GINTDAYS = Nothing : GUSER = Nothing
+        MBOLFIRST = False : GSTRCONTS = "" : frmemailid = Nothing : frmcontacts = Nothing
         App = New Outlook.Application()
         AddIn = New ThisAddIn(New Microsoft.Office.Tools.Outlook.Factory(), New OutlookHost.HostServices(App))
         AddIn.Start()
