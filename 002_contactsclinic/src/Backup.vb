@@ -46,7 +46,7 @@ Public Class Backup
             IO.File.WriteAllText(FILE_PATH & "\sm005.dat", sFolders.ToString)
             ConfigOpt.SetOption("DirPath", txtPath.Text)
             ConfigOpt.Store()
-            System.Diagnostics.Process.Start(GetApplicationPath() & "\AutoBackup.exe")
+            System.Diagnostics.Process.Start(IO.Path.Combine(GetApplicationPath(), "AutoBackup.exe"))
             Close()
         Catch ex As Exception
             Log.LogData(ex)
