@@ -137,6 +137,7 @@ Partial Class Import
         '
         'pnlMailId
         '
+        Me.pnlMailId.Controls.Add(Me.pnlTrial)
         Me.pnlMailId.Controls.Add(Me.lblCancel)
         Me.pnlMailId.Controls.Add(Me.lblNext)
         Me.pnlMailId.Controls.Add(Me.lblBack)
@@ -520,7 +521,6 @@ Partial Class Import
         '
         Me.pnlshow.Controls.Add(Me.lblCancel1)
         Me.pnlshow.Controls.Add(Me.lblNext1)
-        Me.pnlshow.Controls.Add(Me.pnlTrial)
         Me.pnlshow.Controls.Add(Me.btnCancel1)
         Me.pnlshow.Controls.Add(Me.btnNext1)
         Me.pnlshow.Controls.Add(Me.pnlgetfile)

@@ -25,6 +25,7 @@ Public Class Import
             Dc2.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
             Dc2.ReadOnly = True
             Dc2.Visible = True
+            Dc2.Image = My.Resources.cc
             Dc2.Width = 210
 
 
@@ -292,13 +293,14 @@ Public Class Import
                     ' comparing. This drops repeats of an address from the same file.
                     If dgvEmailid.Rows.Cast(Of DataGridViewRow)().FirstOrDefault(Function(r) (r.Cells(1).Value.ToString.Equals(UCase(cn)))) Is Nothing Then
                         If chkSwipe.Checked Then
-                            If frmemailid.Filtermail(cn) Then
+                            If frmemailid.Filtermail(UCase(cn)) Then
                                 NextItem()
+                                Continue For
                             End If
                         End If
-                        ' Addresses already present in column 0 of frmemailid's grid are left out.
-                        ' That comparison is exact and case-sensitive.
-                        If frmemailid.dgvEmailId.Rows.Cast(Of DataGridViewRow)().FirstOrDefault(Function(r) (r.Cells(0).Value.ToString.Equals(cn))) Is Nothing Then
+                        ' Addresses already present in column 0 of frmemailid's grid, which holds
+                        ' them upper-cased, are left out.
+                        If frmemailid.dgvEmailId.Rows.Cast(Of DataGridViewRow)().FirstOrDefault(Function(r) (r.Cells(0).Value.ToString.Equals(UCase(cn)))) Is Nothing Then
 
 
                             If ChkSkipKnown.Checked Then
@@ -499,6 +501,7 @@ Public Class Import
                         mcancel = False
                         lblProcess.Text = "Process cancelled !"
                         StoreMailids1(eTotal)
+                        Exit Sub
                     End If
                     mcancel = False
                 End If
@@ -512,11 +515,12 @@ Public Class Import
 
 
                     If GBOLTRL Or GBOLEXPIRED Then
-                        ' When the expiry check returns True, the run is flagged cancelled and the
-                        ' summary is written. The current contact is still saved on the next line.
+                        ' When the expiry check returns True, the run is flagged cancelled, the
+                        ' summary is written and the current contact is not saved.
                         If CheckExpiryCount("Import") Then
                             mcancel = True
                             StoreMailids1(eTotal)
+                            Exit Sub
                         End If
                     End If
                     objContact.Save()
