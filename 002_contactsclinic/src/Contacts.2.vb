@@ -27,10 +27,7 @@ Partial Public Class Contacts
         InitializeComponent()
     End Sub
 
-    ''' <summary>
-    ''' This has no Handles clause, so it runs only if it is attached with AddHandler.
-    ''' </summary>
-    Private Sub cboLastUpdated_Click(sender As Object, e As EventArgs)
+    Private Sub cboLastUpdated_Click(sender As Object, e As EventArgs) Handles cboLastUpdated.Click
         WebPreview.Tag = ""
 
     End Sub

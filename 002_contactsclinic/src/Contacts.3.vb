@@ -309,7 +309,7 @@ Partial Public Class Contacts
         End Try
     End Sub
 
-    Private Sub dgvLeft_CellPainting(sender As Object, e As DataGridViewCellPaintingEventArgs)
+    Private Sub dgvLeft_CellPainting(sender As Object, e As DataGridViewCellPaintingEventArgs) Handles dgvLeft.CellPainting
         ' All paint parts except ContentForeground are drawn here, so the grid draws no text of
         ' its own. The text is drawn by the render call, and Handled stops the default paint from
         ' drawing over it.
@@ -320,7 +320,7 @@ Partial Public Class Contacts
 
     End Sub
 
-    Private Sub dgvRight_CellPainting(sender As Object, e As DataGridViewCellPaintingEventArgs)
+    Private Sub dgvRight_CellPainting(sender As Object, e As DataGridViewCellPaintingEventArgs) Handles dgvRight.CellPainting
         e.Paint(e.CellBounds, DataGridViewPaintParts.Background Or DataGridViewPaintParts.Border Or DataGridViewPaintParts.ContentBackground _
         Or DataGridViewPaintParts.ErrorIcon Or DataGridViewPaintParts.Focus Or DataGridViewPaintParts.SelectionBackground)
 
@@ -509,7 +509,7 @@ Partial Public Class Contacts
 
             Dim selRow As DataGridViewRow
             Dim selIndex As Integer
-            Dim colIndex As Integer = Me.dgvContacts.Columns("FOLDER").Index
+            Dim colIndex As Integer = Me.dgvContacts.Columns("Folder").Index
             ' The bar stays within Maximum only while selcount matches the number of rows counted
             ' below.
             Me.PrgConProcess.Maximum = selcount

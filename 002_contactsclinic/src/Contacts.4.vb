@@ -130,7 +130,7 @@ Partial Public Class Contacts
         End Try
     End Sub
 
-    Private Sub chkUpType_Click(sender As Object, e As EventArgs)
+    Private Sub chkUpType_Click(sender As Object, e As EventArgs) Handles chkUpType.Click
         Try
             ' A Tag of "1" suppresses this handler, so setting Checked from code does not store
             ' the option or rebuild the form.
@@ -224,8 +224,8 @@ Partial Public Class Contacts
             strMail += GetFieldChooser(chkWebPage, 14)
             strMail += GetFieldChooser(chkHomeAddress, 15)
             strMail += GetFieldChooser(chkHomeCity, 16)
-            strMail += GetFieldChooser(chkHomeZip, 17)
-            strMail += GetFieldChooser(chkHomeState, 18)
+            strMail += GetFieldChooser(chkHomeZip, 18)
+            strMail += GetFieldChooser(chkHomeState, 17)
             strMail += GetFieldChooser(chkHomeCountry, 19)
             strMail += GetFieldChooser(chkHomePhone, 20)
             strMail += GetFieldChooser(chkHomeFax, 21)
@@ -290,8 +290,8 @@ Partial Public Class Contacts
             strMail += GetFieldChooserByForm(chkWebPage, 14)
             strMail += GetFieldChooserByForm(chkHomeAddress, 15)
             strMail += GetFieldChooserByForm(chkHomeCity, 16)
-            strMail += GetFieldChooserByForm(chkHomeZip, 17)
-            strMail += GetFieldChooserByForm(chkHomeState, 18)
+            strMail += GetFieldChooserByForm(chkHomeZip, 18)
+            strMail += GetFieldChooserByForm(chkHomeState, 17)
             strMail += GetFieldChooserByForm(chkHomeCountry, 19)
             strMail += GetFieldChooserByForm(chkHomePhone, 20)
             strMail += GetFieldChooserByForm(chkHomeFax, 21)

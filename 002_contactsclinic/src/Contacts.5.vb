@@ -154,7 +154,7 @@ Partial Public Class Contacts
         Dim mStr As String
         Try
             If System.IO.File.Exists(FILE_PATH & "\" & "sm004.dat") Then
-                WebPreview.Document.Write(FILE_PATH & "\" & "sm004.dat")
+                webFooter.Document.Write(File.ReadAllText(FILE_PATH & "\" & "sm004.dat"))
                 mbolFooter = True
             Else
                 ' Wrapped in pre so the vbCrLf breaks show as separate lines in the browser.
@@ -186,7 +186,7 @@ Partial Public Class Contacts
                                         "</font>"
 
             If System.IO.File.Exists(FILE_PATH & "\" & "sm010.dat") Then
-                WebHeader.Document.Write(FILE_PATH & "\" & "sm010.dat")
+                WebHeader.Document.Write(File.ReadAllText(FILE_PATH & "\" & "sm010.dat"))
             End If
             ' The default header is used whenever IsCode returns False for WebHeader, whether or
             ' not sm010.dat exists.
@@ -263,7 +263,7 @@ Partial Public Class Contacts
     End Sub
 
 
-    Private Sub lblupdate1_Click(sender As Object, e As EventArgs)
+    Private Sub lblupdate1_Click(sender As Object, e As EventArgs) Handles lblupdate1.Click
         Try
             If Not AnyCheck() Then
                 MsgBox("Please select any contact folder", MsgBoxStyle.Critical)
@@ -516,7 +516,7 @@ Partial Public Class Contacts
         End Try
     End Sub
 
-    Private Sub trvFolders_AfterCheck(sender As Object, e As TreeViewEventArgs)
+    Private Sub trvFolders_AfterCheck(sender As Object, e As TreeViewEventArgs) Handles trvFolders.AfterCheck
         Try
             e.Node.TreeView.BeginUpdate()
             If e.Node.Nodes.Count > 0 Then
@@ -531,7 +531,7 @@ Partial Public Class Contacts
         End Try
     End Sub
 
-    Private Sub lblsend1_Click(sender As Object, e As EventArgs)
+    Private Sub lblsend1_Click(sender As Object, e As EventArgs) Handles lblsend1.Click
         Try
             ' Val gives 0 for an empty StrContacts, so sending is refused until a selection has
             ' been counted.

@@ -101,8 +101,8 @@ Partial Public Class Contacts
             End If
             lblVieww.Tag = "EDT"
             lblVieww.Text = "View Source"
-            ToolTipContacts.SetToolTip(lblView, "Show Html Source")
-        ElseIf lblView.Tag = "EDT" Then
+            ToolTipContacts.SetToolTip(lblVieww, "Show Html Source")
+        ElseIf lblVieww.Tag = "EDT" Then
             ' The body HTML is copied into the source box before the toolbar is disabled, so the
             ' box opens on the current content.
             If WebHeader.Visible Then
@@ -345,9 +345,9 @@ Partial Public Class Contacts
                     lblDefault.Enabled = False
             End Select
             AssignFontToCombo(TabHead.SelectedTab.TabIndex)
-            lblView.Text = "View Source"
-            ToolTipContacts.SetToolTip(lblView, "Show Html Source")
-            lblView.Tag = "EDT"
+            lblVieww.Text = "View Source"
+            ToolTipContacts.SetToolTip(lblVieww, "Show Html Source")
+            lblVieww.Tag = "EDT"
         Catch ex As Exception
             Call LogData(ex)
         End Try

@@ -40,7 +40,7 @@ Partial Public Class Contacts
     Private Sub lblRecPrevious_Click(sender As Object, e As EventArgs) Handles lblRecPrevious.Click
         Try
             If cboTo.Items.Count > 0 Then
-                If cboTo.SelectedIndex < cboTo.Items.Count - 1 Then cboTo.SelectedIndex = cboTo.SelectedIndex + 1
+                If cboTo.SelectedIndex > 0 Then cboTo.SelectedIndex = cboTo.SelectedIndex - 1
             End If
         Catch ex As Exception
             Log.LogData(ex)
@@ -51,11 +51,7 @@ Partial Public Class Contacts
     Private Sub lblRecNext_Click(sender As Object, e As EventArgs) Handles lblRecNext.Click
         Try
             If cboTo.Items.Count > 0 Then
-                If Not cboTo.SelectedIndex = 0 Then
-                    If cboTo.SelectedIndex - 1 > 0 Then
-                        cboTo.SelectedIndex = cboTo.SelectedIndex - 1
-                    End If
-                End If
+                If cboTo.SelectedIndex < cboTo.Items.Count - 1 Then cboTo.SelectedIndex = cboTo.SelectedIndex + 1
             End If
         Catch ex As Exception
             Log.LogData(ex)
@@ -368,7 +364,7 @@ Partial Public Class Contacts
         End Try
 
     End Sub
-    Private Sub lblUpdate2_Click(sender As Object, e As EventArgs)
+    Private Sub lblUpdate2_Click(sender As Object, e As EventArgs) Handles lblUpdate2.Click
         Try
             ' Switches to the fixed-column layout, which FillcolumnHeaders and lblBack6_Click
             ' branch on.
@@ -468,7 +464,7 @@ Partial Public Class Contacts
     Private Sub lblSelect3_Click(sender As Object, e As EventArgs) Handles lblSelect3.Click
         SelDeselUpdate()
     End Sub
-    Private Sub lblUpdate3_Click(sender As Object, e As EventArgs)
+    Private Sub lblUpdate3_Click(sender As Object, e As EventArgs) Handles lblUpdate3.Click
         Try
             EnableFrame(5)
             ' Index 3 holds FullName only in the fixed layout. In that case the stored folder

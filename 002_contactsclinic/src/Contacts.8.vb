@@ -245,7 +245,7 @@ Partial Public Class Contacts
             Log.LogData(ex)
         End Try
     End Sub
-    Private Sub lblUpdate4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub lblUpdate4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblUpdate4.Click
         Try
             SelectiveFrame = True
             If dgvContacts.Rows.Count > 0 Then
@@ -287,7 +287,7 @@ Partial Public Class Contacts
         End Try
         Return isModified
     End Function
-    Private Sub lblUpdate5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub lblUpdate5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblUpdate5.Click
         Try
             SelectiveFrame = True
             If dgvContacts.Rows.Count > 0 Then
@@ -305,7 +305,7 @@ Partial Public Class Contacts
             Log.LogData(ex)
         End Try
     End Sub
-    Private Sub lblSmtpSettings_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
+    Private Sub lblSmtpSettings_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lblSmtpSettings.LinkClicked
         Try
             ThisAddIn.Instance.ShowSMTPSettings()
         Catch ex As System.Exception
@@ -313,7 +313,7 @@ Partial Public Class Contacts
         End Try
     End Sub
 
-    Private Sub lblsend2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub lblsend2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblsend2.Click
         Try
             ' Val returns 0 for empty or non-numeric text, so no selection stops here.
             If Val(StrContacts) = 0 Then
@@ -490,7 +490,7 @@ Partial Public Class Contacts
             Log.LogData(ex)
         End Try
     End Sub
-    Private Sub dgvSwiped_CellPainting(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellPaintingEventArgs)
+    Private Sub dgvSwiped_CellPainting(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellPaintingEventArgs) Handles dgvSwiped.CellPainting
         ' The grid paints background, border and selection but not the content foreground. The
         ' text is drawn by hand, and Handled = True stops the grid drawing over it.
         e.Paint(e.CellBounds, DataGridViewPaintParts.All And Not DataGridViewPaintParts.ContentForeground)

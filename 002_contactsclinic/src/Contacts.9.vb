@@ -72,7 +72,7 @@ Partial Public Class Contacts
             LogData(ex)
         End Try
     End Sub
-    Private Sub lblContacts2_Click(sender As Object, e As EventArgs)
+    Private Sub lblContacts2_Click(sender As Object, e As EventArgs) Handles lblContacts2.Click
         Try
 
             ' Trial and expired installs stop here once SwipeCount reaches 15. Val turns a
@@ -295,7 +295,7 @@ Partial Public Class Contacts
             LogData(ex)
         End Try
     End Sub
-    Private Sub lblContacts4_Click(sender As Object, e As EventArgs)
+    Private Sub lblContacts4_Click(sender As Object, e As EventArgs) Handles lblContacts4.Click
         Try
 
             If GBOLTRL Or GBOLEXPIRED Then
@@ -320,7 +320,7 @@ Partial Public Class Contacts
         End Try
     End Sub
 
-    Private Sub lblCancel_Click(sender As Object, e As EventArgs)
+    Private Sub lblCancel_Click(sender As Object, e As EventArgs) Handles lblCancel.Click
         Try
 
             ' Both picked folder IDs are saved so the next session can reuse them.
@@ -344,7 +344,7 @@ Partial Public Class Contacts
             LogData(ex)
         End Try
     End Sub
-    Private Sub lblBrowse1_Click(sender As Object, e As EventArgs)
+    Private Sub lblBrowse1_Click(sender As Object, e As EventArgs) Handles lblBrowse1.Click, lblBrowse2.Click
         Try
             Dim lbltmp As Label
             lbltmp = CType(sender, Label)
@@ -405,14 +405,14 @@ Partial Public Class Contacts
             LogData(ex)
         End Try
     End Function
-    Private Sub lblSelect_Click(sender As Object, e As EventArgs)
+    Private Sub lblSelect_Click(sender As Object, e As EventArgs) Handles lblSelect.Click
         Try
             SelDelselSwipedItems()
         Catch ex As Exception
             LogData(ex)
         End Try
     End Sub
-    Private Sub dgvSwiped_CellMouseClick(sender As Object, e As DataGridViewCellMouseEventArgs)
+    Private Sub dgvSwiped_CellMouseClick(sender As Object, e As DataGridViewCellMouseEventArgs) Handles dgvSwiped.CellMouseClick
         Dim dr As DataGridViewRow
         Dim b As String
 
@@ -488,7 +488,7 @@ Partial Public Class Contacts
         End Try
     End Sub
 
-    Private Sub TabSend_SelectedIndexChanged(sender As Object, e As EventArgs)
+    Private Sub TabSend_SelectedIndexChanged(sender As Object, e As EventArgs) Handles TabSend.SelectedIndexChanged
         If TabSend.SelectedIndex = 2 Then
             FillPreview()
         End If

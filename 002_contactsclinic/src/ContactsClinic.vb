@@ -185,8 +185,8 @@ Partial Public Class Contacts
             lblSwipeHeader.Text = "Send Update Form Via " + ReplaceStr
             lblSendMails.Text = "Send Update Form Via " + ReplaceStr
 
-            prgBar.Visible = True
-            prgBar.Value = 0
+            prgbar1.Visible = True
+            prgbar1.Value = 0
 
             ' Time slice per contact, e.g. "50" contacts gives 7500 / 50 = 150. A zero or
             ' non-numeric count overflows the Integer conversion, and the lines after this are
@@ -301,7 +301,7 @@ Partial Public Class Contacts
             Log.LogData(ex)
         End Try
     End Sub
-    Private Sub chkAllFolders_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub chkAllFolders_CheckedChanged(sender As Object, e As EventArgs) Handles chkAllFolders.CheckedChanged
         Try
             Me.Cursor = Cursors.WaitCursor
 
@@ -483,7 +483,7 @@ Partial Public Class Contacts
 
             WebHeader.Tag = "Load"
 
-            lblView.Tag = "EDT"
+            lblVieww.Tag = "EDT"
             Me.Cursor = Cursors.Arrow
         Catch ex As Exception
             Log.LogData(ex)

@@ -1,0 +1,159 @@
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports Outlook = Microsoft.Office.Interop.Outlook
+
+''' <summary>Update Form / Contacts Maintenance: the contacts updater wizard.</summary>
+Public Class WizardTests
+    Private Shared Function Mailbox() As String
+        Dim recent As String = Now.AddDays(-2).ToString("yyyy-MM-ddTHH:mm:ss")
+        Return "<Mailbox UserName=""Ann Lee"" UserAddress=""ann@example.com""><Store Name=""Personal Folders"">" &
+            "<Folder Name=""Outbox"" DefaultFolder=""Outbox"" DefaultItemType=""olMailItem"" />" &
+            "<Folder Name=""Contacts"" DefaultFolder=""Contacts"" DefaultItemType=""olContactItem"">" &
+            "<Item Class=""IPM.Contact"" FirstName=""Gina"" LastName=""Hall"" Email1Address=""gina@example.com"" CompanyName=""Hall Ltd"" HomeAddressState=""Yorks"" HomeAddressPostalCode=""LS1 4AB"" CreationTime=""2024-01-01T09:00:00"" LastModificationTime=""" & recent & """ />" &
+            "<Item Class=""IPM.Contact"" FirstName=""Ivan"" LastName=""Jones"" Email1Address=""ivan@example.com"" CreationTime=""2024-02-02T09:00:00"" LastModificationTime=""2024-02-02T09:00:00"" />" &
+            "<Item Class=""IPM.Contact"" FirstName=""Kate"" Email1Address=""kate@example.com"" CreationTime=""2024-03-03T09:00:00"" LastModificationTime=""" & recent & """ />" &
+            "<Folder Name=""Old Friends"">" &
+            "<Item Class=""IPM.Contact"" FirstName=""Carl"" LastName=""Dunn"" Email1Address=""carl@example.org"" CompanyName=""Dunn Inc"" CreationTime=""2015-01-01T09:00:00"" LastModificationTime=""2016-03-03T09:00:00"" />" &
+            "<Item Class=""IPM.Contact"" FirstName=""Dora"" LastName=""Fox"" Email1Address=""dora@example.org"" CompanyName=""Fox plc"" CreationTime=""2015-01-01T09:00:00"" LastModificationTime=""2017-04-04T09:00:00"" />" &
+            "<Item Class=""IPM.Contact"" FirstName=""Emil"" LastName=""Gray"" Email1Address=""emil@example.org"" CompanyName=""Gray AG"" CreationTime=""2015-01-01T09:00:00"" LastModificationTime=""" & recent & """ />" &
+            "</Folder></Folder></Store></Mailbox>"
+    End Function
+
+    Private Shared Function Ctl(Of T As Control)(ByVal f As Form, ByVal name As String) As T
+        Return DirectCast(f.Controls.Find(name, True).First(), T)
+    End Function
+
+    ''' <summary>Raises a control's event as a click on it would (OnClick, OnLinkClicked, ...).</summary>
+    Private Shared Sub Raise(ByVal f As Form, ByVal name As String, Optional ByVal onEvent As String = "OnClick", Optional ByVal e As EventArgs = Nothing)
+        Dim c As Control = Ctl(Of Control)(f, name)
+        c.GetType().GetMethod(onEvent, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {If(e, EventArgs.Empty)})
+        AddInHost.Pump(50)
+    End Sub
+
+    ''' <summary>Opens the wizard from the toolbar and ticks the Contacts folder (its sub-folder follows).</summary>
+    Private Shared Function OpenWizard(ByVal host As AddInHost, Optional ByVal caption As String = "Update Form") As Contacts
+        ' AddInHost disposes the last test's forms without closing them, so contactsformclosed never ran.
+        If frmcontacts IsNot Nothing AndAlso frmcontacts.IsDisposed Then frmcontacts = Nothing
+        host.Click(caption)
+        Dim f As Contacts = AddInHost.OpenForm(Of Contacts)()
+        Dim tree As TreeView = Ctl(Of TreeView)(f, "trvFolders")
+        tree.Nodes(0).Nodes.Cast(Of TreeNode)().First(Function(n) n.Text = "Contacts").Checked = True
+        Return f
+    End Function
+
+    ''' <summary>From the contacts grid of a choice: tick every row, then Next through the field chooser.</summary>
+    Private Shared Function RecipientsFromGrid(ByVal f As Contacts) As List(Of String)
+        Raise(f, "lblSelect2")
+        Raise(f, "lblNext6")
+        Raise(f, "lblNext8")
+        Return Recipients(f)
+    End Function
+
+    Private Shared Function Recipients(ByVal f As Contacts) As List(Of String)
+        Return Ctl(Of ComboBox)(f, "cboTo").Items.Cast(Of Object)().Select(Function(o) CStr(o).Substring(CStr(o).IndexOf("\") + 1)).OrderBy(Function(s) s).ToList()
+    End Function
+
+    <Fact>
+    Public Sub EachChoiceListsItsContactsAsRecipients()
+        Dim host As New AddInHost(Mailbox())
+        Dim f As Contacts = OpenWizard(host)
+        Raise(f, "lblupdate1")
+        Raise(f, "lblNext8")
+        Assert.Equal({"carl@example.org", "dora@example.org", "emil@example.org", "gina@example.com", "ivan@example.com", "kate@example.com"}, Recipients(f))
+
+        f.Close()
+        f = OpenWizard(host)
+        Raise(f, "lblUpdate2")
+        Dim grid As DataGridView = Ctl(Of DataGridView)(f, "dgvContacts")
+        Assert.Equal(6, grid.RowCount)
+        grid.Rows(0).Cells(1).Value = 1
+        grid.Rows(4).Cells(1).Value = 1
+        Raise(f, "lblNext6")
+        Raise(f, "lblNext8")
+        Assert.Equal(2, Recipients(f).Count)
+
+        f.Close()
+        f = OpenWizard(host)
+        Raise(f, "lblUpdate3")
+        Dim left As DataGridView = Ctl(Of DataGridView)(f, "dgvLeft")
+        left.ClearSelection()
+        left.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells(0).Value) = "CompanyName").Selected = True
+        Raise(f, "lblAdd")
+        Raise(f, "lblNext")
+        Assert.Equal(6, Ctl(Of DataGridView)(f, "dgvContacts").RowCount)
+        Assert.Equal(6, RecipientsFromGrid(f).Count)
+
+        f.Close()
+        f = OpenWizard(host)
+        Raise(f, "lblUpdate4")
+        Assert.Equal({"carl@example.org", "dora@example.org", "ivan@example.com"}, RecipientsFromGrid(f))
+
+        f.Close()
+        f = OpenWizard(host)
+        Raise(f, "lblUpdate5")
+        Assert.Equal({"ivan@example.com"}, RecipientsFromGrid(f))
+    End Sub
+    ''' <summary>Choice 1 up to the send page, with Home Zip ticked and the subject typed.</summary>
+    Private Shared Function ToSendPage(ByVal host As AddInHost) As Contacts
+        Dim f As Contacts = OpenWizard(host)
+        Raise(f, "lblupdate1")
+        Ctl(Of CheckBox)(f, "chkHomeZip").Checked = True
+        Raise(f, "lblNext8")
+        Ctl(Of TextBox)(f, "txtSubject").Text = "Please check, [[FirstName]]"
+        Return f
+    End Function
+
+    Private Shared Function Preview(ByVal f As Contacts) As String
+        Dim web As Control = Ctl(Of Control)(f, "WebPreview")
+        Return CStr(web.GetType().GetProperty("DocumentText").GetValue(web))
+    End Function
+
+    <Fact>
+    Public Sub PreviewShowsHeaderTheContactsFieldsEntryIdAndFooter()
+        Dim host As New AddInHost(Mailbox())
+        File.WriteAllText(Path.Combine(FILE_PATH, "sm004.dat"), "<b>Footer from file</b>")
+        Dim f As Contacts = ToSendPage(host)
+        Dim tabs As TabControl = Ctl(Of TabControl)(f, "TabSend")
+        tabs.SelectedIndex = 1
+        Raise(f, "lblVieww", "OnLinkClicked", New LinkLabelLinkClickedEventArgs(Nothing))
+        Ctl(Of TextBox)(f, "txtsource").Text = "<body>Typed header</body>"
+        Raise(f, "lblVieww", "OnLinkClicked", New LinkLabelLinkClickedEventArgs(Nothing))
+        Assert.Equal("View Swipe Filter", Ctl(Of Button)(f, "lblView").Text)
+        tabs.SelectedIndex = 2
+        Assert.Contains("[[FirstName]]", Preview(f))
+        Raise(f, "lblRecNext")
+        Dim cboTo As ComboBox = Ctl(Of ComboBox)(f, "cboTo")
+        Assert.Equal(0, cboTo.SelectedIndex)
+        Raise(f, "lblRecNext")
+        Raise(f, "lblRecPrevious")
+        Assert.Equal(0, cboTo.SelectedIndex)
+        Dim gina As Outlook.ContactItem = host.App.GetNamespace("MAPI").GetDefaultFolder(Outlook.OlDefaultFolders.olFolderContacts).Items.OfType(Of Outlook.ContactItem)().First(Function(c) c.FirstName = "Gina")
+        cboTo.SelectedIndex = cboTo.Items.IndexOf("Contacts\gina@example.com")
+        Dim body As String = Preview(f)
+        For Each part In {"Typed header", "&nbsp;Gina", "&nbsp;Hall Ltd", "&nbsp;LS1 4AB", "Entry-ID", "[[" & gina.EntryID & "]]", "Footer from file"}
+            Assert.Contains(part, body)
+        Next
+        Assert.DoesNotContain("Yorks", body)
+        Assert.DoesNotContain("[[", body.Replace("[[" & gina.EntryID & "]]", ""))
+    End Sub
+
+    <Fact>
+    Public Sub OutboxGetsOneMailPerRecipientOnEachSend()
+        Dim host As New AddInHost(Mailbox())
+        Dim f As Contacts = ToSendPage(host)
+        Dim cboTo As ComboBox = Ctl(Of ComboBox)(f, "cboTo")
+        cboTo.SelectedIndex = cboTo.Items.IndexOf("Old Friends\dora@example.org")
+        Dim shown As String = Preview(f)
+        Raise(f, "lblsend1")
+        Assert.Equal("6 of 6 mails are successfully sent.", Ctl(Of Label)(f, "lblprocess").Text)
+        Raise(f, "lblBack3")
+        Raise(f, "lblNext8")
+        Raise(f, "lblsend1")
+        Assert.Equal("6 of 6 mails are successfully sent.", Ctl(Of Label)(f, "lblprocess").Text)
+        Dim mails = host.App.GetNamespace("MAPI").GetDefaultFolder(Outlook.OlDefaultFolders.olFolderOutbox).Items.OfType(Of Outlook.MailItem)().ToList()
+        Assert.Equal(12, mails.Count)
+        Dim dora As Outlook.MailItem = mails.First(Function(m) m.To = "dora@example.org")
+        Assert.Equal("Please check, Dora", dora.Subject)
+        Assert.Equal(shown.TrimEnd(), dora.HTMLBody)
+    End Sub
+End Class
