@@ -60,6 +60,7 @@ Public Class WizardTests
         Raise(f, "lblupdate1")
         Raise(f, "lblNext8")
         Assert.Equal({"carl@example.org", "dora@example.org", "emil@example.org", "gina@example.com", "ivan@example.com", "kate@example.com"}, Recipients(f))
+        Assert.Equal("6 Contact(s) selected.", Ctl(Of Label)(f, "lblTotalcontacts").Text)
 
         f.Close()
         f = OpenWizard(host)
@@ -71,6 +72,7 @@ Public Class WizardTests
         Raise(f, "lblNext6")
         Raise(f, "lblNext8")
         Assert.Equal(2, Recipients(f).Count)
+        Assert.Equal("2 Contact(s) selected.", Ctl(Of Label)(f, "lblTotalcontacts").Text)
 
         f.Close()
         f = OpenWizard(host)
@@ -89,7 +91,8 @@ Public Class WizardTests
         Assert.Equal({"carl@example.org", "dora@example.org", "ivan@example.com"}, RecipientsFromGrid(f))
 
         f.Close()
-        f = OpenWizard(host)
+        f = OpenWizard(host, "Contacts Maintenance")
+        Assert.IsType(Of Assistant)(f)
         Raise(f, "lblUpdate5")
         Assert.Equal({"ivan@example.com"}, RecipientsFromGrid(f))
     End Sub
@@ -155,5 +158,77 @@ Public Class WizardTests
         Dim dora As Outlook.MailItem = mails.First(Function(m) m.To = "dora@example.org")
         Assert.Equal("Please check, Dora", dora.Subject)
         Assert.Equal(shown.TrimEnd(), dora.HTMLBody)
+    End Sub
+    ''' <summary>Types the server into the SMTP Settings window and presses OK, as a person would.</summary>
+    Private Shared Sub SetSmtp(ByVal host As AddInHost, ByVal server As String, ByVal port As Integer)
+        host.Click("SMTP Settings")
+        Dim s As SMTPSettings = AddInHost.OpenForm(Of SMTPSettings)()
+        Ctl(Of TextBox)(s, "txtemail").Text = "ann@example.com"
+        Ctl(Of TextBox)(s, "txtsmtp").Text = server
+        Ctl(Of TextBox)(s, "txtport").Text = CStr(port)
+        Ctl(Of Button)(s, "btnok").PerformClick()
+        AddInHost.Pump(100)
+    End Sub
+
+    ''' <summary>
+    ''' aiosmtpd on 127.0.0.1 with STARTTLS (the wizard always asks for it) and a login that takes
+    ''' any account. Mono's SmtpClient speaks TLS 1.0 only, which the server must allow.
+    ''' </summary>
+    Private Const SmtpServer As String = "import ssl, sys, time" & vbLf &
+        "from aiosmtpd.controller import Controller" & vbLf &
+        "from aiosmtpd.handlers import Mailbox" & vbLf &
+        "from aiosmtpd.smtp import AuthResult" & vbLf &
+        "ctx = ssl.SSLContext(ssl.PROTOCOL_TLS_SERVER)" & vbLf &
+        "ctx.minimum_version = ssl.TLSVersion.TLSv1" & vbLf &
+        "ctx.set_ciphers('DEFAULT:@SECLEVEL=0')" & vbLf &
+        "ctx.load_cert_chain('cert.pem', 'key.pem')" & vbLf &
+        "Controller(Mailbox('mail'), hostname='127.0.0.1', port=int(sys.argv[1]), tls_context=ctx, authenticator=lambda *a: AuthResult(success=True)).start()" & vbLf &
+        "while True: time.sleep(1)"
+
+    ''' <summary>Starts the server in a folder of its own; its mails land in dir/mail/new.</summary>
+    Private Shared Function StartSmtpServer(ByVal dir As String, ByVal port As Integer) As Diagnostics.Process
+        Directory.CreateDirectory(dir)
+        Diagnostics.Process.Start(New Diagnostics.ProcessStartInfo("openssl", "req -x509 -newkey rsa:2048 -nodes -days 1 -subj /CN=127.0.0.1 -keyout key.pem -out cert.pem") With {.WorkingDirectory = dir, .UseShellExecute = False, .RedirectStandardError = True}).WaitForExit()
+        Dim server = Diagnostics.Process.Start(New Diagnostics.ProcessStartInfo("/usr/bin/python3", "-c """ & SmtpServer & """ " & port) With {.WorkingDirectory = dir, .UseShellExecute = False})
+        AddInHost.Pump(10000, Function()
+                                  Try
+                                      Using c As New Net.Sockets.TcpClient("127.0.0.1", port)
+                                      End Using
+                                      Return True
+                                  Catch ex As Exception
+                                      Return False
+                                  End Try
+                              End Function)
+        Return server
+    End Function
+
+    <Fact>
+    Public Sub SmtpSendsEveryMailToTheServerOfTheSettingsAndNoneWithoutOne()
+        Dim listener As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        listener.Start()
+        Dim port As Integer = CType(listener.LocalEndpoint, Net.IPEndPoint).Port
+        listener.Stop()
+        Dim dir As String = Path.Combine(Path.GetTempPath(), "cc-smtp-" & Guid.NewGuid().ToString("N"))
+        Dim server As Diagnostics.Process = StartSmtpServer(dir, port)
+        Net.ServicePointManager.ServerCertificateValidationCallback = Function(o, c, ch, err) True
+        Try
+            Dim host As New AddInHost(Mailbox())
+            gSMTP = Nothing
+            Dim f As Contacts = ToSendPage(host)
+            Raise(f, "lblsend2")
+            Assert.NotNull(AddInHost.OpenForm(Of SMTPSettings)())
+            Assert.Equal("lblprocess", Ctl(Of Label)(f, "lblprocess").Text)
+
+            SetSmtp(host, "127.0.0.1", port)
+            Raise(f, "lblsend2")
+            AddInHost.Pump(5000, Function() Ctl(Of Label)(f, "lblprocess").Text.Contains("successfully"))
+            Assert.Equal("6 of 6 mails are successfully sent.", Ctl(Of Label)(f, "lblprocess").Text)
+            Assert.Equal(6, Directory.GetFiles(Path.Combine(dir, "mail", "new")).Length)
+        Finally
+            Net.ServicePointManager.ServerCertificateValidationCallback = Nothing
+            server.Kill()
+            server.WaitForExit()
+            Directory.Delete(dir, True)
+        End Try
     End Sub
 End Class

@@ -534,7 +534,7 @@ Partial Public Class Contacts
             Else
                 Me.lblSelected.Text = Me.lblSelected2.Text
             End If
-            Me.lblTotal.Text = Me.StrContacts & " Contact(s) selected."
+            Me.lblTotalcontacts.Text = Me.StrContacts & " Contact(s) selected."
             Me.lblcontactss.Text = Me.StrContacts & " Contact(s)."
             Me.Cursor = Cursors.Arrow
             selRow = Nothing

@@ -458,7 +458,7 @@ Partial Public Class Contacts
             ' added.
             strContacts = CStr(Contactcount)
             lblSelected.Text = strfolders
-            lblTotal.Text = strContacts & " Contact(s) selected."
+            lblTotalcontacts.Text = strContacts & " Contact(s) selected."
             lblcontactss.Text = strContacts & " Contact(s)."
             Me.Cursor = Cursors.Arrow
         Catch ex As Exception

@@ -218,12 +218,9 @@ Partial Public Class Contacts
                 End If
                 msgMail.Body = pBody
                 smtpMail.Host = .SMTPAddress
-                ' Port 587 with EnableSsl means SmtpClient upgrades the session with STARTTLS.
-                smtpMail.Port = 587
+                ' With EnableSsl, SmtpClient upgrades the session with STARTTLS.
+                smtpMail.Port = .SMTPPort
                 smtpMail.EnableSsl = True
-                ' Setting UseDefaultCredentials resets Credentials, so the explicit credentials
-                ' must be assigned after it or they are lost.
-                smtpMail.UseDefaultCredentials = True
                 smtpMail.Credentials = New System.Net.NetworkCredential(.UserID, .Pwd)
                 ' A malformed pTo already throws at To.Add, so the result is False and the error
                 ' is logged without sending.
