@@ -22,7 +22,7 @@ Namespace Global.System.Windows.Forms
         Private _document As HtmlDocument
 
         Public Sub New()
-            SetStyle(ControlStyles.ResizeRedraw Or ControlStyles.OptimizedDoubleBuffer Or
+            SetStyle(ControlStyles.ResizeRedraw Or ControlStyles.Selectable Or ControlStyles.OptimizedDoubleBuffer Or
                      ControlStyles.AllPaintingInWmPaint Or ControlStyles.UserPaint, True)
             BackColor = SystemColors.Window
         End Sub

@@ -224,6 +224,7 @@ Public Class WizardTests
             AddInHost.Pump(5000, Function() Ctl(Of Label)(f, "lblprocess").Text.Contains("successfully"))
             Assert.Equal("6 of 6 mails are successfully sent.", Ctl(Of Label)(f, "lblprocess").Text)
             Assert.Equal(6, Directory.GetFiles(Path.Combine(dir, "mail", "new")).Length)
+            Assert.Equal("Send Update Form Via ContactsClinic SMTP.", Ctl(Of Label)(f, "lblSendMails").Text)
         Finally
             Net.ServicePointManager.ServerCertificateValidationCallback = Nothing
             server.Kill()

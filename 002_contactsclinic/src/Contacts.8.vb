@@ -338,7 +338,7 @@ Partial Public Class Contacts
             End If
             ' The frame is switched and the outbox prepared before SendMailSMTP runs.
             EnableFrame(3)
-            InitiateSendOutBox("Microsoft Outlook Outbox.")
+            InitiateSendOutBox("ContactsClinic SMTP.")
             SendMailSMTP()
         Catch ex As System.Exception
             Log.LogData(ex)
