@@ -71,7 +71,7 @@ Public Class WizardTests
         grid.Rows(4).Cells(1).Value = 1
         Raise(f, "lblNext6")
         Raise(f, "lblNext8")
-        Assert.Equal(2, Recipients(f).Count)
+        Assert.Equal({"dora@example.org", "gina@example.com"}, Recipients(f))
         Assert.Equal("2 Contact(s) selected.", Ctl(Of Label)(f, "lblTotalcontacts").Text)
 
         f.Close()
@@ -82,8 +82,14 @@ Public Class WizardTests
         left.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells(0).Value) = "CompanyName").Selected = True
         Raise(f, "lblAdd")
         Raise(f, "lblNext")
-        Assert.Equal(6, Ctl(Of DataGridView)(f, "dgvContacts").RowCount)
-        Assert.Equal(6, RecipientsFromGrid(f).Count)
+        grid = Ctl(Of DataGridView)(f, "dgvContacts")
+        Assert.Equal(6, grid.RowCount)
+        For Each row As DataGridViewRow In grid.Rows
+            If CStr(row.Cells("CompanyName").Value) = "" Then row.Cells(1).Value = 1
+        Next
+        Raise(f, "lblNext6")
+        Raise(f, "lblNext8")
+        Assert.Equal({"ivan@example.com", "kate@example.com"}, Recipients(f))
 
         f.Close()
         f = OpenWizard(host)
@@ -96,6 +102,7 @@ Public Class WizardTests
         Raise(f, "lblUpdate5")
         Assert.Equal({"ivan@example.com"}, RecipientsFromGrid(f))
     End Sub
+
     ''' <summary>Choice 1 up to the send page, with Home Zip ticked and the subject typed.</summary>
     Private Shared Function ToSendPage(ByVal host As AddInHost) As Contacts
         Dim f As Contacts = OpenWizard(host)
@@ -159,6 +166,7 @@ Public Class WizardTests
         Assert.Equal("Please check, Dora", dora.Subject)
         Assert.Equal(shown.TrimEnd(), dora.HTMLBody)
     End Sub
+
     ''' <summary>Types the server into the SMTP Settings window and presses OK, as a person would.</summary>
     Private Shared Sub SetSmtp(ByVal host As AddInHost, ByVal server As String, ByVal port As Integer)
         host.Click("SMTP Settings")
