@@ -185,8 +185,8 @@ Partial Public Class Contacts
             lblSwipeHeader.Text = "Send Update Form Via " + ReplaceStr
             lblSendMails.Text = "Send Update Form Via " + ReplaceStr
 
-            prgBar.Visible = True
-            prgBar.Value = 0
+            prgbar1.Visible = True
+            prgbar1.Value = 0
 
             ' Time slice per contact, e.g. "50" contacts gives 7500 / 50 = 150. A zero or
             ' non-numeric count overflows the Integer conversion, and the lines after this are
@@ -218,12 +218,9 @@ Partial Public Class Contacts
                 End If
                 msgMail.Body = pBody
                 smtpMail.Host = .SMTPAddress
-                ' Port 587 with EnableSsl means SmtpClient upgrades the session with STARTTLS.
-                smtpMail.Port = 587
+                ' With EnableSsl, SmtpClient upgrades the session with STARTTLS.
+                smtpMail.Port = .SMTPPort
                 smtpMail.EnableSsl = True
-                ' Setting UseDefaultCredentials resets Credentials, so the explicit credentials
-                ' must be assigned after it or they are lost.
-                smtpMail.UseDefaultCredentials = True
                 smtpMail.Credentials = New System.Net.NetworkCredential(.UserID, .Pwd)
                 ' A malformed pTo already throws at To.Add, so the result is False and the error
                 ' is logged without sending.
@@ -301,7 +298,7 @@ Partial Public Class Contacts
             Log.LogData(ex)
         End Try
     End Sub
-    Private Sub chkAllFolders_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub chkAllFolders_CheckedChanged(sender As Object, e As EventArgs) Handles chkAllFolders.CheckedChanged
         Try
             Me.Cursor = Cursors.WaitCursor
 
@@ -483,7 +480,7 @@ Partial Public Class Contacts
 
             WebHeader.Tag = "Load"
 
-            lblView.Tag = "EDT"
+            lblVieww.Tag = "EDT"
             Me.Cursor = Cursors.Arrow
         Catch ex As Exception
             Log.LogData(ex)
