@@ -14,7 +14,7 @@ Public Class Pick
 
     Private Sub lblCancel_Click(sender As Object, e As EventArgs) Handles lblCancel.Click
         lblOk.Tag = ""
-        Hide()
+        Close()
     End Sub
 
     Public Sub LoadOutlookFolders(pItemType As enuItemType, pTitle As String, pbolOmitRootFolders As Boolean)

@@ -811,12 +811,12 @@ Public Class Process
             mStart = InStr(mStart, mInStr, UCase(pField) & ":", vbTextCompare)
             Do While mStart > 0
                 mEnd = pBody.IndexOf("[[", mStart)
-                If mEnd = 0 Then
+                If mEnd = -1 Then
                     mStart = pBody.ToUpper().IndexOf(pField.ToUpper() & ":", mStart + pField.ToString.Length)
                 Else
                     Dim mCount As Integer
                     mCount = pBody.IndexOf("]]", mEnd)
-                    If mCount = 0 Then Exit Do
+                    If mCount = -1 Then Exit Do
                     If mCount <> 0 And mCount - mEnd >= 0 Then
                         mvalue = Trim(Replace(Mid(pBody, mEnd + 2, mCount - mEnd - 1), vbTab, "  ", , , vbTextCompare))
                         If UCase(pField) = "ENTRY-ID" Then
@@ -1059,7 +1059,7 @@ Public Class Process
                             Dim mbol As Boolean
                             ' Finds the dgvhidden row for this contact's address, so its bounce
                             ' mail ids can be copied into column 10 of the listed row.
-                            mrowselect1 = frmUndeliverd.dgvhidden.Rows.Cast(Of DataGridViewRow).Where(Function(r) r.Cells("emailid").Value.ToString.ToLower.Equals(LCase(objContactItem.Email1Address))).FirstOrDefault
+                            mrowselect1 = frmUndeliverd.dgvhidden.Rows.Cast(Of DataGridViewRow).Where(Function(r) r.Cells(0).Value.ToString.ToLower.Equals(LCase(objContactItem.Email1Address))).FirstOrDefault
                             mbol = AddProcessedFlag(mrowselect1.Cells(3).Value)
                             Dim objbounce As Clsbounce = Nothing
                             ' VB Collection keys compare without regard to case, so addresses
@@ -1511,7 +1511,7 @@ Public Class Process
                                             End If
                                             If mobjClsbounce Is Nothing Then
                                                 mobjClsbounce = New Clsbounce
-                                                mobjClsbounce.Init(mstr(0), 1)
+                                                mobjClsbounce.Init(mstr(mLoop), 1)
                                                 gbouncecount.Add(mobjClsbounce, mstr(mLoop))
                                             Else
                                                 mobjClsbounce.value = CInt(mobjClsbounce.value) + 1
@@ -1522,17 +1522,6 @@ Public Class Process
                                     If mstr(0) = "" Then
                                         mstr(0) = mstr(1)
                                     End If
-                                    If gbouncecount.Contains(mstr(0)) Then
-                                        mobjClsbounce = gbouncecount(mstr(0))
-                                    End If
-                                    If mobjClsbounce Is Nothing Then
-                                        mobjClsbounce = New Clsbounce
-                                        mobjClsbounce.Init(mstr(0), 1)
-                                        gbouncecount.Add(mobjClsbounce, mstr(0))
-                                    Else
-                                        mobjClsbounce.value = CInt(mobjClsbounce.value) + 1
-                                    End If
-                                    mobjClsbounce = Nothing
 
                                     With frmUndeliverd
                                         For mLoop = 0 To UBound(mstr)
@@ -1664,10 +1653,7 @@ Public Class Process
                                         AddItem(mentryid, "DM", 2)
                                         mentryid = ""
                                         mInteger = 0
-                                        prbprocess.Value = prbprocess.Value + ProgInterval
-                                        If prbprocess.Value > 6340 Then
-                                            prbprocess.Value = 6340
-                                        End If
+                                        prbprocess.Value = Math.Min(prbprocess.Value + ProgInterval, 6340)
                                     End If
                                     ' The leading DELIMETER leaves an empty first piece, which
                                     ' BulidRes skips.
@@ -1784,10 +1770,10 @@ Public Class Process
             ConfigOpt.Store()
             If mCurrentAction = "UPDATES" Then
                 ThisAddIn.Instance.mobjProcessUpdateForm = Nothing
-                ThisAddIn.Instance.EnableProcessButtons(1, True)
+                ThisAddIn.Instance.EnableProcessButtons(2, True)
             ElseIf mCurrentAction = "BOUNCED" Then
                 ThisAddIn.Instance.mobjUndeliverProcessForm = Nothing
-                ThisAddIn.Instance.EnableProcessButtons(2, True)
+                ThisAddIn.Instance.EnableProcessButtons(1, True)
             End If
         Catch ex As Exception
             Log.LogData(ex)

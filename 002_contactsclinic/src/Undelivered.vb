@@ -138,16 +138,16 @@ Public Class Undelivered
                                 Else
                                     rw.Cells(2).Value = rb.Cells(0).Value
                                 End If
-                                rw.Cells(1).Value = rb.Cells(3).Value
+                                rw.Cells(1).Value = mbounced(i)
                                 rw.Cells(3).Value = rb.Cells(2).Value
                                 rw.Cells(4).Value = rb.Cells(4).Value
                                 rw.Cells(0).Value = "1"
                                 rw.Tag = rb.Index
                             Else
-                                If rb.Cells(1).Value <> DELIMETER Then
-                                    rw.Cells(1).Value = rw.Cells(1).Value & ", " & rb.Cells(1).Value
+                                If rb.Cells(0).Value <> DELIMETER Then
+                                    rw.Cells(2).Value = rw.Cells(2).Value & ", " & rb.Cells(0).Value
                                 Else
-                                    rw.Cells(1).Value = "(No Emails)"
+                                    rw.Cells(2).Value = "(No Emails)"
                                 End If
                                 ' Tag collects the comma-separated dgvhidden row indices merged
                                 ' into this row.

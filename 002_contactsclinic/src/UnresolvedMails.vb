@@ -84,9 +84,9 @@ Public Class UnresolvedMails
         Try
             If dgvUnresolvedEmails.SelectedRows Is Nothing Then
             Else
-                ' Drops the first character of column 5's value before the lookup. An item that
-                ' can no longer be found shows a message instead of opening.
-                con = olNs.GetItemFromID(Mid(dgvUnresolvedEmails.SelectedRows(0).Cells(5).Value, 2))
+                ' Column 1 holds the bounce mail's id. An item that can no longer be found shows a
+                ' message instead of opening.
+                con = olNs.GetItemFromID(dgvUnresolvedEmails.SelectedRows(0).Cells(1).Value)
                 If con Is Nothing Then
                     MsgBox("Selected Mail was removed (or) moved from source folder.", MsgBoxStyle.Information)
                 Else
@@ -318,9 +318,10 @@ Public Class UnresolvedMails
                 frmpick.ShowDialog()
                 ' "1" in lblOk.Tag marks a confirmed pick. The node's ImageKey carries the folder
                 ' EntryID that the move uses and that is saved on close.
-                If frmpick.lblOk.Tag = "1" Then
+                If Not frmpick Is Nothing AndAlso frmpick.lblOk.Tag = "1" Then
                     Me.txtBouncedFolder.Text = frmpick.trvFolders.SelectedNode.Text
                     Me.txtBouncedFolder.Tag = frmpick.trvFolders.SelectedNode.ImageKey
+                    frmpick.Close()
                 End If
             Else
                 frmpick.BringToFront()

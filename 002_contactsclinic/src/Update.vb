@@ -4,8 +4,8 @@ Option Explicit On
 Imports Microsoft.Office.Interop
 Public Class Update
     ''' <summary>
-    ''' This field is late bound under Option Strict Off, so EmailId and fratrial are resolved at
-    ''' run time on whatever form the caller assigns.
+    ''' This field is late bound under Option Strict Off, so EmailId is resolved at run time on
+    ''' whatever form the caller assigns.
     ''' </summary>
     Public mobjFrmProcess As Object
     Public mbolNewContact As Boolean
@@ -107,7 +107,7 @@ Public Class Update
                     ' the calling form instead. Clearing GUPDATE makes the next Loadvalues call
                     ' show the dialog rather than process the contact straight away.
                     If GUPDATE = "A" Then
-                        mobjFrmProcess.fratrial.Visible = True
+                        CType(mobjFrmProcess, Process).pnlTrial.Visible = True
                         GUPDATE = ""
                     Else
                         pnlTrial.Visible = True
@@ -213,9 +213,10 @@ Public Class Update
                 frmpick.LoadOutlookFolders(Pick.enuItemType.olContactItem, "Select a folder to move Unresolved Contact:", False)
                 AddHandler frmpick.FormClosed, AddressOf pickformclosed
                 frmpick.ShowDialog()
-                If frmpick.lblOk.Tag = "1" Then
+                If Not frmpick Is Nothing AndAlso frmpick.lblOk.Tag = "1" Then
                     txtUnresolvedFolder.Text = frmpick.trvFolders.SelectedNode.Text
                     txtUnresolvedFolder.Tag = frmpick.trvFolders.SelectedNode.ImageKey
+                    frmpick.Close()
                 End If
             Else
                 frmpick.BringToFront()

@@ -145,6 +145,7 @@ Public Class UpdaterSet
 
     Public Sub LoadUpdaterSettings()
         Try
+            If gFields Is Nothing Then LoadDefaultFields()
             LoadGrid()
             Dim strDetails As String = GetFileData(FILE_PATH & "\sm011.dat")
 
@@ -200,7 +201,6 @@ Public Class UpdaterSet
                 End Try
             Else
                 ' With no settings file, both grids show the default field names.
-                If gFields Is Nothing Then LoadDefaultFields()
                 Dim arrAddMenu = Split(gFields, DELIMETER, , vbTextCompare)
                 Dim intMenu, indx As Integer
                 For intMenu = 0 To arrAddMenu.Count - 1
@@ -375,7 +375,7 @@ Public Class UpdaterSet
                     ' "B" & DELIMETER splits into "A", "B" and "", and the loaders skip the
                     ' trailing empty entry.
                     strMenus = strMenus & .Rows(colIndex).Cells(1).Value & DELIMETER
-                    Dim strAddMenu = New String() {.Rows(colIndex).Cells(1).Value & DELIMETER}
+                    Dim strAddMenu = New String() {.Rows(colIndex).Cells(1).Value}
                     dgvFields.Rows.Add(strAddMenu)
                 Next
             End With
