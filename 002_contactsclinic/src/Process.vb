@@ -705,6 +705,7 @@ Public Class Process
                 mContactItem = FindContact(mEntryid, pFolder)
                 If Not mContactItem Is Nothing Then
                     If mContactItem.Parent.EntryID = olNs.GetDefaultFolder(Outlook.OlDefaultFolders.olFolderDeletedItems).EntryID Then
+                        mContactItem = Nothing
                     End If
                 End If
                 ' No matching contact means the Update form treats the reply as a new contact.

@@ -622,6 +622,7 @@ Public Class Update
             ' GUPDATE is shared state. Once Update All sets "A", each later contact is saved
             ' without showing the dialog until something resets it.
             If GUPDATE = "A" Then
+                LoadUnresolvedSettings()
                 ProcessContact()
             Else
                 tmrDance.Enabled = GTIMER
