@@ -90,9 +90,12 @@ Public Class ProcessTests
     <Fact>
     Public Sub ProcessUpdatesAppliesRepliesAndMakesTheMissingContactInTheChosenFolder()
         Dim inbox = Reply(GoneId, New Dictionary(Of String, String) From {{"FirstName", "Dan"}, {"EmailAddress1", "dan@example.com"}}) &
+                    Reply("00E7E", New Dictionary(Of String, String) From {{"FirstName", "Eve"}}) &
                     Reply(CarolId, New Dictionary(Of String, String) From {{"Business-City", "Newtown"}}) &
                     Reply(BobId, New Dictionary(Of String, String) From {{"Mobile", "555-0199"}})
-        Dim host As New AddInHost(Box(inbox), New Dictionary(Of String, String) From {{"UnresolvedContact", "F3"}})
+        ' Eve's contact was deleted: it lies in Deleted Items.
+        Dim deleted = "<Folder Name=""Deleted Items"" DefaultFolder=""DeletedItems"" DefaultItemType=""olMailItem""><Item Class=""IPM.Contact"" EntryID=""00E7E"" FirstName=""Eva"" /></Folder>"
+        Dim host As New AddInHost(Box(inbox).Replace("<Folder Name=""Deleted Items"" DefaultFolder=""DeletedItems"" DefaultItemType=""olMailItem"" />", deleted), New Dictionary(Of String, String) From {{"UnresolvedContact", "F3"}})
         Dim p = Open(host, "Process Updates")
         Dim shown As New List(Of String)
         Using OnShown(Of Update)(Sub(u)
@@ -103,15 +106,15 @@ Public Class ProcessTests
         End Using
 
         ' Bob's reply comes first (the newest item), then Carol's from the second store; Update All
-        ' takes Dan's without asking.
+        ' takes Eve's and Dan's without asking.
         Assert.Equal({"Contacts:TrueFalse", "Old Contacts:FalseTrue"}, shown)
         Dim bob = Folder(host, "Contacts").Single(Function(c) Value(c, "FirstName") = "Bob")
         Assert.Equal("555-0199", Value(bob, "MobileTelephoneNumber"))
         Assert.True(bob.Elements("UserProperty").Any(Function(u) u.Attribute("Name").Value = "Updated"))
         Assert.Equal("Newtown", Value(Folder(host, "Old Contacts").Single(), "BusinessAddressCity"))
-        Assert.Equal("dan@example.com", Value(Folder(host, "Friends").Single(), "Email1Address"))
+        Assert.Equal({"Eve", "Dan"}, Folder(host, "Friends").Select(Function(c) Value(c, "FirstName")))
         Assert.Empty(Folder(host, "Inbox"))
-        Assert.Equal(Enumerable.Repeat("Processed by ContactsClinic", 3), Folder(host, "Deleted Items").Select(Function(m) Value(m, "Subject")))
+        Assert.Equal({"Eva"}.Concat(Enumerable.Repeat("Processed by ContactsClinic", 4)), Folder(host, "Deleted Items").Select(Function(m) If(Value(m, "Subject"), Value(m, "FirstName"))))
     End Sub
 
     <Fact>
@@ -119,6 +122,7 @@ Public Class ProcessTests
         Dim labels = Fields.Select(Function(f) "My " & f).ToArray()
         Dim values = Fields.ToDictionary(Function(f) f, Function(f) "v-" & f.ToLower())
         Dim host As New AddInHost(Box(Reply(BobId, values, labels)))
+        gFields = Nothing ' as on a new start: no field names loaded yet
         File.WriteAllText(Path.Combine(FILE_PATH, "sm011.dat"), String.Join("|", labels) & "|" & vbCrLf)
         Dim p = Open(host, "Process Updates")
         Dim read As String() = Nothing
