@@ -72,7 +72,7 @@ Partial Public Class Contacts
             LogData(ex)
         End Try
     End Sub
-    Private Sub lblContacts2_Click(sender As Object, e As EventArgs)
+    Private Sub lblContacts2_Click(sender As Object, e As EventArgs) Handles lblContacts2.Click
         Try
 
             ' Trial and expired installs stop here once SwipeCount reaches 15. Val turns a
@@ -119,6 +119,7 @@ Partial Public Class Contacts
             itms = pMFolder.Items.Restrict("[Email1Address] = '" & Replace(pEmail, "'", "''") & "'")
 
             If itms.Count <> 0 Then
+                strEntryId = itms(1).EntryID
                 Return True
             Else
                 strEntryId = ""
@@ -134,7 +135,7 @@ Partial Public Class Contacts
         Try
             lblswipestatus.Text = ""
             lblSwipeProcess.Text = ""
-            lblSend.Text = "Cancel"
+            lblSend4.Text = "Cancel"
             lblSwipeHeader.Text = "Saving Contacts to the '" & ReplaceStr & "' Folder"
             prgBar.Value = 0
             ' The progress bar runs on a 7500 scale. With 4 rows the step is 1875. The Integer
@@ -216,6 +217,7 @@ Partial Public Class Contacts
                             dr.Tag = strEntryId
 
                         End If
+                        precontacts.Add(dr.Tag, olNs.GetItemFromID(dr.Tag))
                         lblSwipeProcess.Text = "Processing " & lintCount & " of " & Scount
                         eProgIntval = eProgIntval + ProgInterval
                         ' Rounding of ProgInterval can push the sum past 7500, as in the 11-row
@@ -267,7 +269,7 @@ Partial Public Class Contacts
             End If
 
             lblswipestatus.Text = ""
-            lblSend.Text = "Finish"
+            lblSend4.Text = "Finish"
             ' The cancelled text also appears whenever Err still holds an error number.
             If Err.Number <> 0 Or Cancel = True Then
                 lblSwipeProcess.Text = "Process Cancelled"
@@ -295,7 +297,7 @@ Partial Public Class Contacts
             LogData(ex)
         End Try
     End Sub
-    Private Sub lblContacts4_Click(sender As Object, e As EventArgs)
+    Private Sub lblContacts4_Click(sender As Object, e As EventArgs) Handles lblContacts4.Click
         Try
 
             If GBOLTRL Or GBOLEXPIRED Then
@@ -320,7 +322,7 @@ Partial Public Class Contacts
         End Try
     End Sub
 
-    Private Sub lblCancel_Click(sender As Object, e As EventArgs)
+    Private Sub lblCancel_Click(sender As Object, e As EventArgs) Handles lblCancel.Click
         Try
 
             ' Both picked folder IDs are saved so the next session can reuse them.
@@ -344,7 +346,7 @@ Partial Public Class Contacts
             LogData(ex)
         End Try
     End Sub
-    Private Sub lblBrowse1_Click(sender As Object, e As EventArgs)
+    Private Sub lblBrowse1_Click(sender As Object, e As EventArgs) Handles lblBrowse1.Click, lblBrowse2.Click
         Try
             Dim lbltmp As Label
             lbltmp = CType(sender, Label)
@@ -405,14 +407,14 @@ Partial Public Class Contacts
             LogData(ex)
         End Try
     End Function
-    Private Sub lblSelect_Click(sender As Object, e As EventArgs)
+    Private Sub lblSelect_Click(sender As Object, e As EventArgs) Handles lblSelect.Click
         Try
             SelDelselSwipedItems()
         Catch ex As Exception
             LogData(ex)
         End Try
     End Sub
-    Private Sub dgvSwiped_CellMouseClick(sender As Object, e As DataGridViewCellMouseEventArgs)
+    Private Sub dgvSwiped_CellMouseClick(sender As Object, e As DataGridViewCellMouseEventArgs) Handles dgvSwiped.CellMouseClick
         Dim dr As DataGridViewRow
         Dim b As String
 
@@ -488,7 +490,7 @@ Partial Public Class Contacts
         End Try
     End Sub
 
-    Private Sub TabSend_SelectedIndexChanged(sender As Object, e As EventArgs)
+    Private Sub TabSend_SelectedIndexChanged(sender As Object, e As EventArgs) Handles TabSend.SelectedIndexChanged
         If TabSend.SelectedIndex = 2 Then
             FillPreview()
         End If

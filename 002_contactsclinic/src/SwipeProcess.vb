@@ -62,12 +62,12 @@ Public Class SwipeProcess
                     ModCommon.olNs = ModCommon.olApp.GetNamespace("MAPI")
                 End If
 
-                LWSDate = ConfigOpt.GetOption("Fawoms", LBOLTRL)
+                LWSDate = ConfigOpt.GetOption("Fawoms", "")
                 ' Each Exit Sub inside this Try skips all the trial steps after it.
                 If LWSDate = "" And LBOLTRL = True Then ModCommon.GBOLEXPIRED = True : Exit Sub
 
                 LBOLTRL = False
-                LWETDAte = ConfigOpt.GetOption("Lawoms", LBOLTRL)
+                LWETDAte = ConfigOpt.GetOption("Lawoms", "")
                 If LWETDAte = "" And LBOLTRL = True Then ModCommon.GBOLEXPIRED = True : Exit Sub
 
                 ' This start value turns the trial off: GUSER comes from the end value with "^"
@@ -374,7 +374,7 @@ Public Class SwipeProcess
                         frmemailid.EmailLoad()
                     End If
                     If frmemailid.Filtermail(pItem) Then Exit Sub
-                    Dim drow As DataGridViewRow = frmemailid.dgvEmailId.Rows.Cast(Of DataGridViewRow)().Where(Function(r) r.Cells(0).Value.ToString().Equals(pItem)).FirstOrDefault()
+                    Dim drow As DataGridViewRow = frmemailid.dgvEmailId.Rows.Cast(Of DataGridViewRow)().Where(Function(r) r.Cells(0).Value.ToString().Equals(UCase(pItem))).FirstOrDefault()
                     If drow Is Nothing Then
                         If CheckKnown(pItem) = False Then
                             frmcontacts.dgvSwiped.Rows.Add()
@@ -638,8 +638,8 @@ Public Class SwipeProcess
     End Function
     Private Sub LoadAllSettings()
         Try
-            mOwnmails = GetFileData(FILE_PATH & "\SM003.dat")
-            mSwipeFilters = GetFileData(FILE_PATH & "\SM006.dat")
+            mOwnmails = GetFileData(FILE_PATH & "\sm003.dat")
+            mSwipeFilters = GetFileData(FILE_PATH & "\sm006.dat")
             LoadCacheForIE()
 
         Catch ex As System.Exception
@@ -656,7 +656,7 @@ Public Class SwipeProcess
             ' covers both.
             GSTRCONTS = strContents
             ' For IE Error Emails
-            strContents = ModCommon.LoadCacheIE(ModCommon.FILE_PATH + "\" + "SM012.dat")
+            strContents = ModCommon.LoadCacheIE(ModCommon.FILE_PATH + "\" + "sm012.dat")
             GSTRIECONTS = strContents
             GSTRCONTS &= GSTRIECONTS
             ' For IE
