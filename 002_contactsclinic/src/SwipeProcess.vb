@@ -42,11 +42,13 @@ Public Class SwipeProcess
             If ModCommon.FILE_PATH Is Nothing Then
                 ModCommon.SetContactsClinicFolderPath()
                 ConfigOpt.Initialize(IO.Path.Combine(ModCommon.FILE_PATH, "ContactsClinic.cfg"))
+                ModCommon.SwipeCount = ConfigOpt.GetOption("A", "0")
                 ' Tag "1" marks browser mode. The Tick handler, ProcessSwipeFolder1 and
                 ' FormClosing all branch on it. The scan starts when the 2000 ms timer first
                 ' ticks.
                 InitiateFromIE()
                 tmrDelay.Tag = "1"
+                ModCommon.GBOLFROMIE = True
                 tmrDelay.Start()
 
                 ' Outside the add-in host, reuse a running Outlook if there is one, otherwise
