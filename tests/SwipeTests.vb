@@ -81,8 +81,10 @@ Public Class SwipeTests
     Public Sub TheTrialCounterAtFifteenAddsNoContact()
         StartAndSelect({1}, New Dictionary(Of String, String) From {{"A", "15"}}).Click("Swipe Mails")
         Swiped()
-        RaiseClick(Ctl(Of Control)(AddInHost.OpenForm(Of Contacts)(), "lblContacts4"))
+        Dim form = AddInHost.OpenForm(Of Contacts)()
+        RaiseClick(Ctl(Of Control)(form, "lblContacts4"))
         Assert.Single(XDocument.Load(Environment.GetEnvironmentVariable("OUTLOOK_STUB_MAILBOX")).Descendants("Email1Address"))
+        Assert.True(Ctl(Of Control)(form, "pnlTrial").Visible)
     End Sub
 
     <Fact>
@@ -106,13 +108,13 @@ Public Class SwipeTests
 
     <Fact>
     Public Sub TheBrowserTextEntryRunsItsTrialCheckAndListsTheNewAddresses()
-        Dim host As New AddInHost(Mailbox, New Dictionary(Of String, String) From {{"A", "15"}})
-        ' The lists as Options and a browser run write them; the add-in's own start is undone.
+        Dim host As New AddInHost(Mailbox)
+        ' The lists as Options and an earlier browser run wrote them; the options of a first run, counter A used up.
         File.WriteAllText(FILE_PATH & "/sm003.dat", "INFO@SHOP.COM" & vbCrLf)
         File.WriteAllText(FILE_PATH & "/sm006.dat", "SALES@" & vbCrLf)
         File.WriteAllText(FILE_PATH & "/SM009.dat", "bob@known.com" & vbCrLf)
         File.WriteAllText(FILE_PATH & "/sm012.dat", "old@web.org" & vbCrLf)
-        ConfigOpt.SetOption("Fawoms", "") : ConfigOpt.SetOption("Lawoms", "") : ConfigOpt.Store()
+        ConfigOpt.SetOption("Fawoms", "") : ConfigOpt.SetOption("Lawoms", "") : ConfigOpt.SetOption("A", "15") : ConfigOpt.Store()
         FILE_PATH = Nothing
         Try
             Dim entry As New SwipeProcess("Mail|info@shop.com|sales@shop.com|bob@known.com|old@web.org|new@web.org,|new@web.org|z@web.org>D>")
