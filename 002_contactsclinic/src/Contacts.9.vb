@@ -119,6 +119,7 @@ Partial Public Class Contacts
             itms = pMFolder.Items.Restrict("[Email1Address] = '" & Replace(pEmail, "'", "''") & "'")
 
             If itms.Count <> 0 Then
+                strEntryId = itms(1).EntryID
                 Return True
             Else
                 strEntryId = ""
@@ -134,7 +135,7 @@ Partial Public Class Contacts
         Try
             lblswipestatus.Text = ""
             lblSwipeProcess.Text = ""
-            lblSend.Text = "Cancel"
+            lblSend4.Text = "Cancel"
             lblSwipeHeader.Text = "Saving Contacts to the '" & ReplaceStr & "' Folder"
             prgBar.Value = 0
             ' The progress bar runs on a 7500 scale. With 4 rows the step is 1875. The Integer
@@ -216,6 +217,7 @@ Partial Public Class Contacts
                             dr.Tag = strEntryId
 
                         End If
+                        precontacts.Add(dr.Tag, olNs.GetItemFromID(dr.Tag))
                         lblSwipeProcess.Text = "Processing " & lintCount & " of " & Scount
                         eProgIntval = eProgIntval + ProgInterval
                         ' Rounding of ProgInterval can push the sum past 7500, as in the 11-row
@@ -267,7 +269,7 @@ Partial Public Class Contacts
             End If
 
             lblswipestatus.Text = ""
-            lblSend.Text = "Finish"
+            lblSend4.Text = "Finish"
             ' The cancelled text also appears whenever Err still holds an error number.
             If Err.Number <> 0 Or Cancel = True Then
                 lblSwipeProcess.Text = "Process Cancelled"
