@@ -155,6 +155,7 @@ Partial Public Class Emailid
             Dc3.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
             Dc3.ReadOnly = True
             Dc3.AutoSizeMode = DataGridViewAutoSizeColumnMode.Fill
+            Dc3.Name = "Filters"
             dgvFilter.Columns.Insert(0, Dc3)
             dgvFilter.Sort(dgvFilter.Columns(0), ListSortDirection.Ascending)
 

@@ -194,7 +194,7 @@ Partial Public Class Emailid
             For Each rows In dgvEmailId.Rows
                 ' Column 0 must hold TextAndImageCell cells; a failed cast is logged and the file
                 ' is not written.
-                mstrEmailId.AppendLine(CStr(CType(dgvEmailId.Item(0, rows.Index), TextAndImageCell).Value))
+                mstrEmailId.Append(CStr(CType(dgvEmailId.Item(0, rows.Index), TextAndImageCell).Value) & vbCrLf)
             Next
             ' The whole file is rewritten on each call, one address per line.
             WriteFileData(FILE_PATH & "\sm003.dat", mstrEmailId.ToString())
@@ -289,14 +289,14 @@ Partial Public Class Emailid
             Tmrcache.Enabled = False
             ShowContacts()
             mbolLoad = True
-            IO.File.Delete(FILE_PATH & "\sm009.dat")
+            IO.File.Delete(FILE_PATH & "\SM009.dat")
             IniCatch(False)
             lblTotContacts.Visible = False
             lblTotVal.Visible = False
             ' BeginInvoke queues LoadCache to run after this handler returns, so the rest of this
             ' handler, including SaveEmailsToFile, runs before the rebuild clears GSTRCONTS.
             Me.BeginInvoke(New MethodInvoker(AddressOf LoadCache))
-            ' Writes the list still held in memory back to sm009.dat, which was deleted above;
+            ' Writes the list still held in memory back to SM009.dat, which was deleted above;
             ' LoadCache later overwrites it with the rebuilt list.
             SaveEmailsToFile()
             If dgvEmailId.Rows.Count > 0 Then MBOLFIRST = False
@@ -311,7 +311,7 @@ Partial Public Class Emailid
 
     Public Sub SaveEmailsToFile()
         Try
-            WriteFileData(FILE_PATH & "\sm009.dat", GSTRCONTS)
+            WriteFileData(FILE_PATH & "\SM009.dat", GSTRCONTS)
         Catch ex As Exception
             LogData(ex)
         End Try
@@ -322,6 +322,7 @@ Partial Public Class Emailid
             Me.Cursor = Cursors.WaitCursor
             dt.Clear()
             GSTRCONTS = ""
+            mcancel = False
             lblFolder.Text = "Initializing..."
             prgCache.Visible = False
             lblFolder.Visible = True
@@ -335,8 +336,6 @@ Partial Public Class Emailid
                 If mcancel = True Then
                     mcancel = False
                     lblFolder.Text = ""
-                    ' SM009.dat and sm009.dat name the same file, because Windows file names
-                    ' ignore case.
                     WriteFileData(FILE_PATH & "\SM009.dat", mcolEmail.ToString)
                     LoadEmailsFromFile()
                     mcolEmail = Nothing
@@ -415,13 +414,12 @@ Partial Public Class Emailid
         Dim mstr As String = ""
         Try
             Dim mint As Int32 = 0
-            ' Needs at least seven rows in dgvTools, as LoadTools adds; a selected row is saved as
-            ' 1.
+            ' Needs at least seven rows in dgvTools, as LoadTools adds; a ticked row (Tag other
+            ' than "US") is saved as 1.
             For mint = 0 To 6
-                mstr = mstr & Val(IIf(dgvTools.Rows.Item(mint).Selected = True, "1", "0")) & ", "
+                mstr = mstr & Val(IIf(CType(dgvTools(0, mint), TextAndImageCell).Tag = "US", "0", "1")) & ","
             Next
-            ' Only the final space is cut, so seven rows give a string such as "1, 0, 0, 0, 0, 0,
-            ' 0,".
+            ' The final comma is cut, so seven rows give a string such as "1,0,1,1,1,1,1".
             mstr = Mid(mstr, 1, Len(mstr) - 1)
             SetOption("ToolbarButtons", mstr)
             Store()
@@ -432,7 +430,7 @@ Partial Public Class Emailid
                 SetOption("AutoRefresh", "0")
                 Store()
             End If
-            SetOption("RefreshDuration", cboAutoRefresh.SelectedText)
+            SetOption("RefreshDuration", cboAutoRefresh.SelectedIndex)
             Store()
 
         Catch ex As Exception

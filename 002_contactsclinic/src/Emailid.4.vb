@@ -80,7 +80,7 @@ GoNext:
                         ' from throwing on a duplicate key.
                         If Not emailcol.Contains(cont.Email1Address) Then
                             If ModCommon.ValidateEmail(cont.Email1Address) = True Then
-                                mcolEmail.AppendLine(cont.Email1Address)
+                                mcolEmail.Append(cont.Email1Address & vbCrLf)
                                 emailcol.Add(cont.Email1Address, cont.Email1Address)
                                 addcache(cont.Email1Address)
                             End If
@@ -94,7 +94,7 @@ GoNext:
                     If Not Microsoft.VisualBasic.Left(cont.Email2Address, 7).Equals("Error -") Then
                         If Not emailcol.Contains(cont.Email2Address) Then
                             If ModCommon.ValidateEmail(cont.Email2Address) = True Then
-                                mcolEmail.AppendLine(cont.Email2Address)
+                                mcolEmail.Append(cont.Email2Address & vbCrLf)
                                 emailcol.Add(cont.Email2Address, cont.Email2Address)
                                 addcache(cont.Email2Address)
                             End If
@@ -107,7 +107,7 @@ GoNext:
                     If Not Microsoft.VisualBasic.Left(cont.Email3Address, 7).Equals("Error -") Then
                         If Not emailcol.Contains(cont.Email3Address) Then
                             If ModCommon.ValidateEmail(cont.Email3Address) = True Then
-                                mcolEmail.AppendLine(cont.Email3Address)
+                                mcolEmail.Append(cont.Email3Address & vbCrLf)
                                 emailcol.Add(cont.Email3Address, cont.Email3Address)
                                 addcache(cont.Email3Address)
                             End If
@@ -175,10 +175,8 @@ GoNext:
             Dim r As DataGridViewRow
             Dim strDirty As New System.Text.StringBuilder
             For Each r In dgvFilter.Rows
-                strDirty.AppendLine(CType(dgvFilter.Item(0, r.Index), TextAndImageCell).Value)
+                strDirty.Append(CType(dgvFilter.Item(0, r.Index), TextAndImageCell).Value & vbCrLf)
             Next
-            ' Written as sm006.dat but read back as SM006.dat. This works because Windows file
-            ' names are case-insensitive.
             ModCommon.WriteFileData(ModCommon.FILE_PATH & "\sm006.dat", strDirty.ToString)
 
         Catch ex As Exception
@@ -195,12 +193,12 @@ GoNext:
             SaveSwipeFilters()
             Dim strDirty As New System.Text.StringBuilder
             For Each r In dgvMailBox.Rows
-                strDirty.AppendLine(CType(dgvMailBox.Item(0, r.Index), TextAndImageCell).Value)
+                strDirty.Append(CType(dgvMailBox.Item(0, r.Index), TextAndImageCell).Value & vbCrLf)
             Next
             ModCommon.WriteFileData(ModCommon.FILE_PATH & "\sm007.dat", strDirty.ToString)
             strDirty.Clear()
             For Each r In dgvUndeliver.Rows
-                strDirty.AppendLine(CType(dgvUndeliver.Item(0, r.Index), TextAndImageCell).Value)
+                strDirty.Append(CType(dgvUndeliver.Item(0, r.Index), TextAndImageCell).Value & vbCrLf)
             Next
             ModCommon.WriteFileData(ModCommon.FILE_PATH & "\sm008.dat", strDirty.ToString)
         Catch ex As Exception
@@ -303,7 +301,7 @@ GoNext:
     Private Sub LoadEmailAddress()
         Try
             dgvEmailId.Rows.Clear()
-            Dim pEmails As String = ModCommon.GetFileData(ModCommon.FILE_PATH & "\SM003.dat")
+            Dim pEmails As String = ModCommon.GetFileData(ModCommon.FILE_PATH & "\sm003.dat")
             Dim spltemail() As String
             Dim spltemailwithName() As String
             If Not pEmails = "" Then
@@ -379,7 +377,7 @@ GoNext:
         AddMailbox()
     End Sub
 
-    Private Sub dgvFilter_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub dgvFilter_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles dgvFilter.KeyDown
         Try
             If e.KeyCode = Keys.Delete Then DeleteFilter()
         Catch ex As Exception
@@ -435,7 +433,7 @@ GoNext:
         End Try
     End Sub
    
-    Private Sub dgvMailBox_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub dgvMailBox_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles dgvMailBox.KeyDown
         Try
             If e.KeyCode = Keys.Delete Then DeleteMailBox()
         Catch ex As Exception
@@ -455,7 +453,7 @@ GoNext:
         End Try
     End Sub
 
-    Private Sub dgvUndeliver_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub dgvUndeliver_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles dgvUndeliver.KeyDown
         Try
             If e.KeyCode = Keys.Delete Then DeleteUndeliver()
         Catch ex As Exception
@@ -494,7 +492,7 @@ GoNext:
     ''' </summary>
     Private Sub loadFilters()
         Try
-            Dim pEMails As String = ModCommon.GetFileData(ModCommon.FILE_PATH & "\SM006.dat")
+            Dim pEMails As String = ModCommon.GetFileData(ModCommon.FILE_PATH & "\sm006.dat")
             Dim spleemails() As String
             Dim i As Integer
             If Not pEMails = "" Then
@@ -506,7 +504,7 @@ GoNext:
                 Next
             End If
 
-            pEMails = ModCommon.GetFileData(ModCommon.FILE_PATH & "\SM007.dat")
+            pEMails = ModCommon.GetFileData(ModCommon.FILE_PATH & "\sm007.dat")
             If Not pEMails = "" Then
                 spleemails = Split(pEMails, vbCrLf)
                 For i = 0 To UBound(spleemails)
@@ -518,7 +516,7 @@ GoNext:
             ' The mailbox defaults are applied before the undeliverable file is read, and each
             ' list is defaulted independently.
             If (dgvMailBox.Rows.Count = 0) Then ModifyUndeliverMailList(2)
-            pEMails = ModCommon.GetFileData(ModCommon.FILE_PATH & "\SM008.dat")
+            pEMails = ModCommon.GetFileData(ModCommon.FILE_PATH & "\sm008.dat")
             If Not pEMails = "" Then
                 spleemails = Split(pEMails, vbCrLf)
                 For i = 0 To UBound(spleemails)
@@ -576,11 +574,10 @@ GoNext:
         Dim isFiltered As Boolean
         Try
             If dgvFilter.Rows.Count > 0 Then
-                ' Matches when a stored filter entry contains pEmail, not the other way round.
-                ' String.Contains is case-sensitive and AddToGrid stores entries upper-cased, so
-                ' lower-case letters in pEmail never match. Needs a column named "Filters".
+                ' Matches when pEmail, upper-cased as AddToGrid stores the entries, contains a
+                ' stored filter entry. Needs the column named "Filters" (EmailLoad names it).
                 ' Returns False if an exception is logged.
-                Dim searchRow As DataGridViewRow = (From row As DataGridViewRow In dgvFilter.Rows Where row.Cells("Filters").Value IsNot Nothing AndAlso row.Cells("Filters").Value.ToString.Contains(pEmail)).FirstOrDefault()
+                Dim searchRow As DataGridViewRow = (From row As DataGridViewRow In dgvFilter.Rows Where row.Cells("Filters").Value IsNot Nothing AndAlso UCase(pEmail).Contains(row.Cells("Filters").Value.ToString)).FirstOrDefault()
                 If searchRow IsNot Nothing Then
                     isFiltered = True
                 Else
@@ -612,8 +609,8 @@ GoNext:
             txtFilter.Text = ""
             txtMailBox.Text = ""
             txtUndeliver.Text = ""
-            ' Stops ReadContactsInSubFolders at its next folder. While mcancel stays True, a new
-            ' read exits at its first folder.
+            ' Stops ReadContactsInSubFolders at its next folder. A new read clears it when it
+            ' starts (LoadCache).
             mcancel = True
             MBOLFIRST = False
             Me.Hide()

@@ -257,11 +257,12 @@ Public Module ModCommon
   End Function
 
   ''' <summary>
-  ''' Overwrites any existing file, and WriteLine adds a trailing newline.
+  ''' Overwrites any existing file, and WriteLine adds a trailing CrLf.
   ''' </summary>
   Sub WriteFileData(ByVal path As String, ByVal textm As String)
     Try
       Dim objWriter As New System.IO.StreamWriter(path)
+      objWriter.NewLine = vbCrLf
       objWriter.WriteLine(textm)
       objWriter.Close()
     Catch ex As Exception

@@ -58,7 +58,6 @@ Public NotInheritable Class ThisAddIn
     Private TmrBlink As New Timer
     Dim McolMails As New Collection
     Dim McolContacts As New Collection
-    Dim frmEmailId As New Emailid
     Friend Shared _instance As ThisAddIn
     Private frmprocess As Process
     Private frmSwipeProcess As SwipeProcess
@@ -108,6 +107,21 @@ Public NotInheritable Class ThisAddIn
             ' The config file lives under FILE_PATH, so SetContactsClinicFolderPath must run
             ' before this line.
             ConfigOpt.Initialize(System.IO.Path.Combine(FILE_PATH, "ContactsClinic.cfg"))
+            ' The Options window is ModCommon.frmemailid, the one instance that Import, Swipe
+            ' and Process read the lists from.
+            frmemailid = New Emailid
+            ' What SMTP Settings stored, for what sends mail through gSMTP.
+            With gSMTP
+                .FromName = ConfigOpt.GetOption("FromName", "")
+                .ReplyEmail = ConfigOpt.GetOption("ReplyMail", "")
+                .FromEmail = ConfigOpt.GetOption("FromMail", "")
+                .SMTPAddress = ConfigOpt.GetOption("SMTPServer", "")
+                .SMTPPort = Val(ConfigOpt.GetOption("SMTPPort", "0"))
+                .Interval = Val(ConfigOpt.GetOption("Interval", "0"))
+                .Authentication = Val(ConfigOpt.GetOption("ChkAth", "0"))
+                .UserID = ConfigOpt.GetOption("User", "")
+                .Pwd = ConfigOpt.GetOption("Pwd", "")
+            End With
 
             olApp = Me.Application
             TmrBlink.Interval = 600

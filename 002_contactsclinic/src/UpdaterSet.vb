@@ -145,6 +145,8 @@ Public Class UpdaterSet
 
     Public Sub LoadUpdaterSettings()
         Try
+            ' LoadGrid and both branches below need the default field names.
+            If gFields Is Nothing Then LoadDefaultFields()
             LoadGrid()
             Dim strDetails As String = GetFileData(FILE_PATH & "\sm011.dat")
 
@@ -200,7 +202,6 @@ Public Class UpdaterSet
                 End Try
             Else
                 ' With no settings file, both grids show the default field names.
-                If gFields Is Nothing Then LoadDefaultFields()
                 Dim arrAddMenu = Split(gFields, DELIMETER, , vbTextCompare)
                 Dim intMenu, indx As Integer
                 For intMenu = 0 To arrAddMenu.Count - 1
