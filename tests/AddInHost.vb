@@ -12,6 +12,7 @@ Public Class AddInHost
     Public ReadOnly AddIn As ThisAddIn
     Public ReadOnly MailboxPath As String
     Private Shared mLast As AddInHost
+    Private Shared ReadOnly mAddIns As New List(Of ThisAddIn)
 
     ''' <summary>A fresh mailbox (pMailboxXml, or a default one), empty options unless pOptions
     ''' names some, then the add-in's start.</summary>
@@ -21,8 +22,10 @@ Public Class AddInHost
         If mLast IsNot Nothing Then
             mLast.App.ActiveExplorer().RaiseClose()
             mLast.AddIn.Stop()
-            DirectCast(GetType(ThisAddIn).GetField("TmrBlink", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(mLast.AddIn), Timer).Stop()
         End If
+        For Each addIn As ThisAddIn In mAddIns
+            DirectCast(GetType(ThisAddIn).GetField("TmrBlink", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(addIn), Timer).Stop()
+        Next
         mLast = Me
         Dim dir As String = Path.Combine(Path.GetTempPath(), "cc-test-" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(dir)
@@ -45,6 +48,7 @@ Public Class AddInHost
         MBOLFIRST = False : GSTRCONTS = "" : frmemailid = Nothing : frmcontacts = Nothing
         App = New Outlook.Application()
         AddIn = New ThisAddIn(New Microsoft.Office.Tools.Outlook.Factory(), New OutlookHost.HostServices(App))
+        mAddIns.Add(AddIn)
         AddIn.Start()
         Pump(200)
     End Sub

@@ -192,7 +192,7 @@ Public Class ProcessTests
                     Mail("Mail delivery failed", "nobody@nowhere.example: unknown user") &
                     Mail("Lunch", "See you at noon, bob@example.com")
         Dim host As New AddInHost(Box(inbox), New Dictionary(Of String, String) From {{"BouncedFolder", "F2"}})
-        File.WriteAllText(Path.Combine(FILE_PATH, "SM003.dat"), "ann@example.com,Ann" & vbCrLf)
+        File.WriteAllText(Path.Combine(FILE_PATH, "sm003.dat"), "ANN@EXAMPLE.COM" & vbCrLf)
         Ctl(Of Button)(Open(host, "Process Bounced Mails"), "btndelivered").PerformClick()
         AddInHost.Pump(3000, Function() AddInHost.OpenForm(Of Undelivered)()?.Visible)
         Dim u = AddInHost.OpenForm(Of Undelivered)()

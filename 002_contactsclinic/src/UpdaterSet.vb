@@ -145,6 +145,7 @@ Public Class UpdaterSet
 
     Public Sub LoadUpdaterSettings()
         Try
+            ' LoadGrid and both branches below need the default field names.
             If gFields Is Nothing Then LoadDefaultFields()
             LoadGrid()
             Dim strDetails As String = GetFileData(FILE_PATH & "\sm011.dat")
