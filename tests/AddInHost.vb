@@ -53,6 +53,14 @@ Public Class AddInHost
         Pump(200)
     End Sub
 
+    ''' <summary>A later start of the add-in on the same options folder and mailbox.</summary>
+    Public Shared Sub Restart()
+        Dim addIn As New ThisAddIn(New Microsoft.Office.Tools.Outlook.Factory(), New OutlookHost.HostServices(New Outlook.Application()))
+        mAddIns.Add(addIn)
+        addIn.Start()
+        Pump(200)
+    End Sub
+
     ''' <summary>Every button the add-in added to the explorer's command bars, the menu's too.</summary>
     Public Function Buttons() As List(Of CommandBarButton)
         Dim found As New List(Of CommandBarButton)

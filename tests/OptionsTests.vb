@@ -53,13 +53,6 @@ Public Class OptionsTests
         Return File.ReadAllText(Path.Combine(FILE_PATH, pFile)).Split({vbCrLf}, StringSplitOptions.RemoveEmptyEntries)
     End Function
 
-    ''' <summary>A later start of the add-in on the same options folder and mailbox.</summary>
-    Private Shared Sub Restart()
-        Dim addIn As New ThisAddIn(New Microsoft.Office.Tools.Outlook.Factory(), New OutlookHost.HostServices(New Outlook.Application()))
-        addIn.Start()
-        AddInHost.Pump(200)
-    End Sub
-
     Private Shared Function OpenOptions(ByVal pHost As AddInHost) As Emailid
         AddInHost.Pump(3000, Function() GSTRCONTS <> "")
         pHost.Click("Options")
@@ -182,7 +175,7 @@ Public Class OptionsTests
 
         File.AppendAllText(Path.Combine(FILE_PATH, "SM009.dat"), "new@example.com" & vbCrLf)
         GSTRCONTS = ""
-        Restart()
+        AddInHost.Restart()
         Assert.Equal(expected.Concat({"new@example.com"}), GSTRCONTS.Split({vbCrLf}, StringSplitOptions.RemoveEmptyEntries))
         Assert.False(frmemailid.Visible)
     End Sub
@@ -200,7 +193,7 @@ Public Class OptionsTests
         Ctl(Of Button)(f, "lblOk").PerformClick()
         Assert.Equal("1,0,1,1,1,1,1", ConfigOpt.GetOption("ToolbarButtons"))
 
-        Restart()
+        AddInHost.Restart()
         Assert.False(ThisAddIn.Instance.CheckToolbarButton(1))
         Assert.True(ThisAddIn.Instance.CheckToolbarButton(0))
         Assert.True(ThisAddIn.Instance.CheckToolbarButton(2))
@@ -266,7 +259,7 @@ Public Class OptionsTests
         Next
 
         gSMTP = Nothing
-        Restart()
+        AddInHost.Restart()
         Assert.Equal("127.0.0.1", gSMTP.SMTPAddress)
         Assert.Equal(2525, gSMTP.SMTPPort)
         Assert.Equal("ann@example.com", gSMTP.FromEmail)

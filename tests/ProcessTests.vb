@@ -253,6 +253,15 @@ Public Class ProcessTests
             Ctl(Of Button)(p, "btnBrowse").PerformClick()
         End Using
         Assert.Equal(2, picks)
+        Using OnShown(Of Pick)(Sub(k)
+                                   Dim tree = Ctl(Of TreeView)(k, "trvFolders")
+                                   tree.SelectedNode = tree.Nodes(0).Nodes.Cast(Of TreeNode)().First(Function(n) n.Text = "Inbox")
+                                   Ctl(Of Button)(k, "lblOk").PerformClick()
+                               End Sub)
+            Ctl(Of Button)(p, "btnBrowse").PerformClick()
+        End Using
+        Assert.Equal("Inbox", Ctl(Of TextBox)(p, "Txtfolder").Text)
+        Assert.Null(AddInHost.OpenForm(Of Pick)())
         Ctl(Of Button)(p, "btnprocess3").PerformClick()
         Assert.Equal("Process for Contacts Updates completed!", Ctl(Of Label)(p, "lblcompleted").Text)
         host.Button("Process Updates").Enabled = False

@@ -161,10 +161,14 @@ Public Class Pick
                 End If
             End If
 
-            ' The caller reads Tag: "1" means a folder was picked, and "" means cancelled. Hide
-            ' keeps the form alive so this can be read.
+            ' The caller reads Tag: "1" means a folder was picked, and "" means cancelled. Ending
+            ' the dialog through DialogResult keeps the form alive so this can be read, and gives
+            ' the other windows back (Hide leaves them disabled under Mono).
             lblOk.Tag = "1"
-            Hide()
+            ' Under Mono the dialog's windows are destroyed when ShowDialog returns, and the tree
+            ' would forget its selected node: off the form, its window and the choice outlive it.
+            Controls.Remove(trvFolders)
+            DialogResult = DialogResult.OK
 
         Catch ex As Exception
             Log.LogData(ex)
