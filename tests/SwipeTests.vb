@@ -6,10 +6,10 @@ Imports Outlook = Microsoft.Office.Interop.Outlook
 
 Public Class SwipeTests
     ' Inbox: bob is a known contact, ann the person's own address (stored upper-cased by Options),
-    ' carol comes twice, frank's body repeats his own address.
+    ' carol comes twice, frank's body repeats his own address, junk.com is a swipe filter.
     Private Const Mailbox As String = "<Mailbox UserName=""Ann Lee"" UserAddress=""ann@example.com""><Store Name=""Personal Folders"">" &
         "<Folder Name=""Inbox"" DefaultFolder=""Inbox"" DefaultItemType=""olMailItem"">" &
-        "<Item Class=""IPM.Note"" Subject=""One"" Body=""Write to dave@new.com or erin@new.com."" SenderName=""Bob Ray"" SenderEmailAddress=""bob@known.com"">" &
+        "<Item Class=""IPM.Note"" Subject=""One"" Body=""Write to dave@new.com, spam@junk.com or erin@new.com."" SenderName=""Bob Ray"" SenderEmailAddress=""bob@known.com"">" &
         "<Recipient Type=""olTo"" Name=""Ann Lee"" Address=""ann@example.com"" /><Recipient Type=""olCC"" Name=""Carol New"" Address=""carol@new.com"" /></Item>" &
         "<Item Class=""IPM.Note"" Subject=""Two"" Body=""From frank@new.com"" SenderName=""Frank New"" SenderEmailAddress=""frank@new.com"">" &
         "<Recipient Type=""olTo"" Name=""Ann"" Address=""Ann@Example.com"" /><Recipient Type=""olTo"" Name=""George"" Address=""george@new.com"" /><Recipient Type=""olCC"" Name=""Bob Ray"" Address=""bob@known.com"" /></Item>" &
@@ -24,6 +24,7 @@ Public Class SwipeTests
         Dim host As New AddInHost(Mailbox, pOptions)
         AddInHost.Pump(5000, Function() GSTRCONTS IsNot Nothing AndAlso GSTRCONTS.Contains("bob@known.com"))
         frmemailid = New Emailid
+        File.WriteAllText(FILE_PATH & "/sm006.dat", "JUNK.COM" & vbCrLf)
         frmemailid.EmailLoad()
         File.WriteAllText(FILE_PATH & "/SM009.dat", "bob@known.com" & vbCrLf)
         frmemailid.LoadEmailsFromFile()
