@@ -39,7 +39,7 @@ Public Class ImportTests
     End Function
 
     <Fact>
-    Public Sub ImportListsTheNewAddressesAndCreatesThemInTheRememberedFolder()
+    Public Sub ImportListsTheNewAddressesAndCreatesThemInTheFolderPickedOverTheRememberedOne()
         Dim host As AddInHost = Nothing
         Dim imp As Import = OpenImport(host, New Dictionary(Of String, String) From {{"ImportFolder", "FRIENDS01"}})
         Assert.Equal("Friends", imp.txtConfolder.Text)
@@ -51,14 +51,27 @@ Public Class ImportTests
             Assert.Contains(Enumerable.Range(cell.Left, cell.Width), Function(x) Enumerable.Range(cell.Top, cell.Height).Any(Function(y) shot.GetPixel(x, y).GetBrightness() < 0.3))
         End Using
 
+        Dim picker As New Timer With {.Interval = 100}
+        AddHandler picker.Tick, Sub()
+                                    Dim k As Pick = AddInHost.OpenForm(Of Pick)()
+                                    If k Is Nothing OrElse Not k.Visible Then Return
+                                    picker.Stop()
+                                    k.trvFolders.SelectedNode = k.trvFolders.Nodes(0).Nodes.Cast(Of TreeNode)().First(Function(n) n.Text = "Contacts")
+                                    k.lblOk.PerformClick()
+                                End Sub
+        picker.Start()
+        imp.btnPick.PerformClick()
+        Assert.Equal("Contacts", imp.txtConfolder.Text)
         imp.lblNext.PerformClick()
-        Assert.Equal({"DAVE@EXAMPLE.ORG", "EVE@EXAMPLE.NET"}, Addresses(host, "Friends").OrderBy(Function(s) s).ToArray())
-        Assert.Equal("2 EmailIDs are imported successfully to the folder: Friends", imp.lblcompleted.Text)
+        Assert.Equal({"bob@example.com", "carol@example.com", "DAVE@EXAMPLE.ORG", "EVE@EXAMPLE.NET"}, Addresses(host, "Contacts").OrderBy(Function(s) s).ToArray())
+        Assert.Empty(Addresses(host, "Friends"))
+        Assert.Equal("2 EmailIDs are imported successfully to the folder: Contacts", imp.lblcompleted.Text)
         Assert.Contains(Directory.GetFiles(FILE_PATH), Function(f) Path.GetFileName(f).ToLower() = "sm009.dat" AndAlso IO.File.ReadAllText(f).Contains("EVE@EXAMPLE.NET"))
         Dim file As String = imp.txtFile.Text
         imp.Close()
         Assert.Equal(file, ConfigOpt.GetOption("ImportFile"))
-        Assert.Equal("FRIENDS01", ConfigOpt.GetOption("ImportFolder"))
+        Assert.Equal(CStr(imp.txtConfolder.Tag), ConfigOpt.GetOption("ImportFolder"))
+        Assert.NotEqual("FRIENDS01", ConfigOpt.GetOption("ImportFolder"))
     End Sub
 
     <Fact>

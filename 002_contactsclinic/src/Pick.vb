@@ -12,6 +12,23 @@ Public Class Pick
     Dim mbolOmitRootFolders As Boolean
     Dim enuItemIndex As enuItemType
 
+    ''' <summary>
+    ''' The callers' FormClosed, which clears their reference to the picker. It is raised when the
+    ''' picker closes without a choice, and after Ok only when the caller, having read the folder,
+    ''' closes the picker.
+    ''' </summary>
+    Public Shadows Event FormClosed As FormClosedEventHandler
+
+    Protected Overrides Sub OnFormClosed(e As FormClosedEventArgs)
+        ' The base also gives the other windows back (under Mono).
+        MyBase.OnFormClosed(e)
+        If lblOk.Tag <> "1" Then RaiseEvent FormClosed(Me, e)
+    End Sub
+
+    Private Sub Pick_Disposed(sender As Object, e As EventArgs) Handles Me.Disposed
+        If lblOk.Tag = "1" Then RaiseEvent FormClosed(Me, New FormClosedEventArgs(CloseReason.UserClosing))
+    End Sub
+
     Private Sub lblCancel_Click(sender As Object, e As EventArgs) Handles lblCancel.Click
         lblOk.Tag = ""
         Close()
@@ -163,7 +180,8 @@ Public Class Pick
 
             ' The caller reads Tag: "1" means a folder was picked, and "" means cancelled. Ending
             ' the dialog through DialogResult keeps the form alive so this can be read, and gives
-            ' the other windows back (Hide leaves them disabled under Mono).
+            ' the other windows back (Hide leaves them disabled under Mono); the callers' FormClosed
+            ' waits until they close the picker.
             lblOk.Tag = "1"
             ' Under Mono the dialog's windows are destroyed when ShowDialog returns, and the tree
             ' would forget its selected node: off the form, its window and the choice outlive it.
