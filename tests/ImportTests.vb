@@ -101,7 +101,7 @@ Public Class ImportTests
     End Sub
 
     <Fact>
-    Public Sub SearchInvalidEmailsListsTheBadContactsOfTwoFoldersAndRemovesTheTickedOne()
+    Public Sub SearchInvalidEmailsListsTheBadContactsOfTwoFoldersAndRemovesTheTickedOnes()
         Dim host As New AddInHost(String.Format(Box,
             Known & "<Item Class=""IPM.Contact"" FirstName=""Nobody"" CompanyName=""Acme"" /><Item Class=""IPM.Contact"" FirstName=""John"" Email1Address=""john@"" />",
             "<Item Class=""IPM.Contact"" FirstName=""Dan"" Email1Address=""dan@example.org"" /><Item Class=""IPM.Contact"" FirstName=""Mary"" Email1Address=""mary at example.org"" />"))
@@ -126,5 +126,15 @@ Public Class ImportTests
         Assert.Equal({"bob@example.com", "carol@example.com", "john@"}, Addresses(host, "Contacts"))
         Assert.Equal({"dan@example.org", "mary at example.org"}, Addresses(host, "Friends"))
         Assert.Equal({"Contacts (1)", "john@", "Friends (1)", "mary at example.org"}, frm.dgvContacts.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells(1).Value)).ToArray())
+
+        ' Then the last contact of each folder, both ticked, go with their group rows.
+        GetType(InvalidMails).GetMethod("dgvContacts_CellClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frm, {Nothing, New DataGridViewCellEventArgs(0, 1)})
+        GetType(InvalidMails).GetMethod("dgvContacts_CellClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frm, {Nothing, New DataGridViewCellEventArgs(0, 3)})
+        answer.Start()
+        frm.lblRemove.PerformClick()
+        Assert.Equal({"bob@example.com", "carol@example.com"}, Addresses(host, "Contacts"))
+        Assert.Equal({"dan@example.org"}, Addresses(host, "Friends"))
+        Assert.Empty(frm.dgvContacts.Rows)
+        Assert.True(frm.pnlNoFound.Visible)
     End Sub
 End Class

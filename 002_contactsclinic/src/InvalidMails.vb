@@ -216,6 +216,9 @@ Public Class InvalidMails
                     If FoundRow IsNot Nothing Then
                         If Groupwisecount = 0 Then
                             dgvContacts.Rows.Remove(FoundRow)
+                            ' The group row stood just above this one, so the next row to visit
+                            ' has moved down by one too.
+                            ir -= 1
                         Else
                             ' Rebuild the caption from the text before the first "(", so "Contacts
                             ' (3)" becomes "Contacts (2)". The Tag is then set to match.
