@@ -3,7 +3,8 @@ Imports Microsoft.VisualBasic.FileIO
 
 ''' <summary>
 ''' Backup Contacts: the add-in's Backup window lists the folders in sm005.dat and starts AutoBackup,
-''' whose form Automatic writes their contacts to FILE_PATH\ContactsExport.csv.
+''' whose form Automatic writes their contacts to ContactsExport.csv in the backup folder (DirPath,
+''' else FILE_PATH\ContactsBackup).
 ''' </summary>
 Public Class BackupTests
     Private Const Mailbox As String =
@@ -19,9 +20,9 @@ Public Class BackupTests
         "</Store></Mailbox>"
 
     ''' <summary>The CSV's rows, each field under its heading.</summary>
-    Private Shared Function ReadCsv() As List(Of Dictionary(Of String, String))
+    Private Shared Function ReadCsv(Optional ByVal pFolder As String = "ContactsBackup") As List(Of Dictionary(Of String, String))
         Dim rows As New List(Of Dictionary(Of String, String))
-        Using parser As New TextFieldParser(Path.Combine(FILE_PATH, "ContactsExport.csv"))
+        Using parser As New TextFieldParser(Path.Combine(FILE_PATH, pFolder, "ContactsExport.csv"))
             parser.SetDelimiters(",")
             parser.HasFieldsEnclosedInQuotes = True
             Dim header As String() = parser.ReadFields()
@@ -42,7 +43,7 @@ Public Class BackupTests
             AddInHost.Pump(20000, Function() frm.Controls.Find("lblFolder", True)(0).Text = "Finished!")
             Assert.Equal("Finished!", frm.Controls.Find("lblFolder", True)(0).Text)
         End Using
-        Assert.False(File.Exists(Path.Combine(FILE_PATH, "ContactsExport.xlsx")))
+        Assert.False(File.Exists(Path.Combine(FILE_PATH, "ContactsBackup", "ContactsExport.xlsx")))
     End Sub
 
     <Fact>
@@ -58,7 +59,7 @@ Public Class BackupTests
         Assert.Equal("Kent", bob("Home State"))
         Assert.Equal("http://bob.example", bob("Web Page"))
         Assert.Equal("Acme ""Big"" Co", bob("Company"))
-        Assert.Contains(",""Acme """"Big"""" Co"",", File.ReadAllText(Path.Combine(FILE_PATH, "ContactsExport.csv")))
+        Assert.Contains(",""Acme """"Big"""" Co"",", File.ReadAllText(Path.Combine(FILE_PATH, "ContactsBackup", "ContactsExport.csv")))
     End Sub
 
     <Fact>
@@ -101,10 +102,10 @@ Public Class BackupTests
             Assert.Null(AddInHost.OpenForm(Of Backup)())
 
             ' The AutoBackup.exe this test's click started does the backup, and stays open until ended.
-            AddInHost.Pump(30000, Function() File.Exists(Path.Combine(FILE_PATH, "ContactsExport.csv")) AndAlso Not File.Exists(Path.Combine(FILE_PATH, "ContactsExport.xlsx")))
+            AddInHost.Pump(30000, Function() File.Exists(Path.Combine(dirPath, "ContactsExport.csv")) AndAlso Not File.Exists(Path.Combine(dirPath, "ContactsExport.xlsx")))
             Assert.Single(AutoBackupChildren())
-            Assert.Equal(3, ReadCsv().Count)
-            Assert.True(Directory.Exists(dirPath))
+            Assert.Equal(3, ReadCsv("MyBackups").Count)
+            Assert.False(File.Exists(Path.Combine(FILE_PATH, "ContactsExport.csv")))
         Finally
             AutoBackupChildren().ForEach(Sub(p) p.Kill())
         End Try

@@ -18,7 +18,7 @@ Imports Microsoft.Office.Interop
 ''' <summary>
 ''' On the first timer tick after loading, this form reads folder EntryIDs from sm005.dat and
 ''' collects their contacts. It writes them to ContactsExport.xlsx and then to ContactsExport.csv
-''' under FILE_PATH, deleting the xlsx afterwards.
+''' in the backup folder (Pathname), deleting the xlsx afterwards.
 ''' </summary>
 Public Class Automatic
 
@@ -211,7 +211,7 @@ Public Class Automatic
 
     'Backing up contacts to excel
     Private Sub BackupContacts(ContactsItemss As IEnumerable(Of Outlook.ContactItem))
-        Dim _excelPath As String = FILE_PATH & "\ContactsExport.xlsx"
+        Dim _excelPath As String = Pathname & "\ContactsExport.xlsx"
         ' HDR=Yes makes the first row hold the column names, so the Create table column list
         ' becomes the header row. ConvertExcelToCsv builds the same string to read it back, and
         ' the two must stay in step.
@@ -226,7 +226,7 @@ Public Class Automatic
             Else
                 ContactsExportToExcel(strConn, ContactsItemss)
             End If
-            ConvertExcelToCsv(_excelPath, FILE_PATH & "\ContactsExport.csv")
+            ConvertExcelToCsv(_excelPath, Pathname & "\ContactsExport.csv")
         Catch ex As Exception
             Log.LogData(ex)
         End Try
