@@ -58,7 +58,24 @@ Public Class StartJobsTests
         Assert.Equal("info@vendor.example", CStr(mail.Recipients(1).Address))
 
         host.Click("Help")
-        Assert.Contains("OlHelp_Click", File.ReadAllText(Directory.GetFiles(FILE_PATH, "*.log").Single()))
+        ' Help starts the help file beside the add-in; here no viewer can open it.
+        Dim log As String = File.ReadAllText(Directory.GetFiles(FILE_PATH, "*.log").Single())
+        Assert.Contains("OlHelp_Click", log)
+        Assert.DoesNotContain("Cannot find the specified file", log)
+        Assert.True(File.Exists(Path.Combine(GetApplicationPath(), "ContactsClinicHelp.chm")))
+    End Sub
+
+    <Fact>
+    Public Sub BasicFeaturesShowsAtEachStartUntilDontShowThisAgainIsTicked()
+        Dim host As New AddInHost()
+        AddInHost.OpenForm(Of Welcome)().Close()
+        AddInHost.Restart()
+        Dim shown As Welcome = AddInHost.OpenForm(Of Welcome)()
+        Assert.True(shown.ChkDontShow.Visible)
+        shown.ChkDontShow.Checked = True
+        shown.Close()
+        AddInHost.Restart()
+        Assert.Null(AddInHost.OpenForm(Of Welcome)())
     End Sub
 
     <Fact>

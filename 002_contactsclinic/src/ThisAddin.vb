@@ -286,7 +286,7 @@ Public NotInheritable Class ThisAddIn
             ElseIf GBOLTRL Then
                 BlinkStatus(GINTDAYS & " days Remaining...")
             End If
-            If MBOLSPLASH AndAlso ConfigOpt.GetOption("Flash", "1") <> "0" Then
+            If MBOLSPLASH OrElse ConfigOpt.GetOption("Flash", "1") <> "0" Then
                 Dim fwelcome As New Welcome()
                 fwelcome.Show()
             End If

@@ -1,6 +1,7 @@
 ''' <summary>
-''' Basic Features: what the toolbar's tools do. Shown on a first start unless "Don't show this
-''' again" turned it off (the Flash option), and from the toolbar without that check box.
+''' Basic Features: what the toolbar's tools do. Shown at a first start and at each later start
+''' until "Don't show this again" turned it off (the Flash option), and from the toolbar without
+''' that check box.
 ''' </summary>
 Public Class Welcome
 

@@ -46,7 +46,7 @@ Public Class ExplorerWindow
         mExplorer = explorer
         mAddIn = addIn
         Text = "Outlook (host example)"
-        Size = New Size(900, 600)
+        Size = New Size(1200, 600)
         mItems.Columns.Add("Item", 300)
         mItems.Columns.Add("From / Address", 250)
         mItems.Columns.Add("Class", 150)
@@ -94,7 +94,9 @@ Public Class ExplorerWindow
     ''' <summary>Captions, visibility and enabled state follow the add-in's controls.</summary>
     Private Sub SyncControls(ByVal sender As Object, ByVal e As EventArgs)
         For Each pair In mShown
-            pair.Key.Text = If(pair.Value.Caption = "", " ", pair.Value.Caption)
+            Dim caption As String = If(pair.Value.Caption = "", " ", pair.Value.Caption)
+            ' A longer caption widens its toolbar, so that the whole of it shows.
+            If pair.Key.Text <> caption Then pair.Key.Text = caption : mToolbars.PerformLayout()
             pair.Key.Visible = pair.Value.Visible
             pair.Key.Enabled = pair.Value.Enabled
         Next
