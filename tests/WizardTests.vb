@@ -67,6 +67,11 @@ Public Class WizardTests
         Raise(f, "lblUpdate2")
         Dim grid As DataGridView = Ctl(Of DataGridView)(f, "dgvContacts")
         Assert.Equal(6, grid.RowCount)
+        ' The not-updated link ticks the contacts never updated (only Ivan), and unticks again.
+        Raise(f, "lblSelect3")
+        Assert.Equal({"ivan@example.com"}, Ticked(grid))
+        Raise(f, "lblSelect3")
+        Assert.Empty(Ticked(grid))
         grid.Rows(0).Cells(1).Value = 1
         grid.Rows(4).Cells(1).Value = 1
         Raise(f, "lblNext6")
@@ -101,7 +106,24 @@ Public Class WizardTests
         Assert.IsType(Of Assistant)(f)
         Raise(f, "lblUpdate5")
         Assert.Equal({"ivan@example.com"}, RecipientsFromGrid(f))
+        ' Sent, then back to the choices in the same window: another choice with one row ticked
+        ' by a click mails that row only.
+        Raise(f, "lblsend1")
+        Raise(f, "lblBack3")
+        Raise(f, "lblBack8")
+        Raise(f, "lblBack6")
+        Raise(f, "lblUpdate4")
+        grid = Ctl(Of DataGridView)(f, "dgvContacts")
+        Dim dora As Integer = grid.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells(2).Value) = "dora@example.org").Index
+        Raise(f, "dgvContacts", "OnCellClick", New DataGridViewCellEventArgs(1, dora))
+        Raise(f, "lblNext6")
+        Raise(f, "lblNext8")
+        Assert.Equal({"dora@example.org"}, Recipients(f))
     End Sub
+
+    Private Shared Function Ticked(ByVal grid As DataGridView) As String()
+        Return grid.Rows.Cast(Of DataGridViewRow)().Where(Function(r) CStr(r.Cells(1).Value) = "1").Select(Function(r) CStr(r.Cells(2).Value)).ToArray()
+    End Function
 
     ''' <summary>Choice 1 up to the send page, with Home Zip ticked and the subject typed.</summary>
     Private Shared Function ToSendPage(ByVal host As AddInHost) As Contacts

@@ -182,7 +182,10 @@ Partial Public Class Contacts
                     y = True
                 End If
             Next
+            ' The header box follows without its handler, which would tick every row.
+            RemoveHandler ckBox.CheckedChanged, AddressOf ckBoxcheckedchanged
             ckBox.Checked = y
+            AddHandler ckBox.CheckedChanged, AddressOf ckBoxcheckedchanged
             dgvContacts.EndEdit()
         Catch ex As Exception
             LogData(ex)
@@ -194,6 +197,7 @@ Partial Public Class Contacts
     ''' </summary>
     Private Sub ckBoxcheckedchanged(sender As Object, e As EventArgs)
         Try
+            MbolTouch = True
             For iii As Integer = 0 To dgvContacts.RowCount - 1
                 If ckBox.Checked = True Then
                     dgvContacts.Item(1, iii).Value = 1

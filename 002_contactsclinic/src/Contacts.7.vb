@@ -102,6 +102,8 @@ Partial Public Class Contacts
         Try
             dgvContacts.Rows.Clear()
             dgvContacts.Columns.Clear()
+            ' New rows: the recipients are rebuilt from them on the next Next.
+            MbolTouch = True
             Dim colImg As New DataGridViewImageColumn()
             Dim colCheck As New DataGridViewCheckBoxColumn()
             Dim colEmail1Address As New DataGridViewTextBoxColumn()
@@ -285,6 +287,9 @@ Partial Public Class Contacts
             If dgvContacts.Columns.Contains("Folder") Then row.Cells("Folder").Value = folderName
 
             If dgvContacts.Columns.Contains("LastUpdated") Then row.Cells("LastUpdated").Value = dr.LastModificationTime
+            ' "1" marks a contact that was never updated (the test of the "never been updated"
+            ' choice), which SelDeselUpdate ticks.
+            If dgvContacts.Columns.Contains("sort") Then row.Cells("sort").Value = IIf(dr.CreationTime = dr.LastModificationTime, "1", "0")
         Catch ex As Exception
             Log.LogData(ex)
         End Try
@@ -398,6 +403,8 @@ Partial Public Class Contacts
                 Else
                     chec.Value = 1
                 End If
+                ' The recipients are rebuilt from the ticks on the next Next.
+                MbolTouch = True
             End If
         Catch ex As Exception
             Log.LogData(ex)
