@@ -116,6 +116,18 @@ Public Class AddInHost
         Loop
     End Sub
 
+    ''' <summary>Runs pAct on each visible T the message loop shows (modal windows included), until stopped.</summary>
+    Public Shared Function OnShown(Of T As Form)(ByVal pAct As Action(Of T)) As Timer
+        Dim seen As New HashSet(Of Form)
+        Dim tm As New Timer With {.Interval = 50}
+        AddHandler tm.Tick, Sub()
+                                Dim f = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(x) x.Visible AndAlso Not seen.Contains(x))
+                                If f IsNot Nothing Then seen.Add(f) : pAct(f)
+                            End Sub
+        tm.Start()
+        Return tm
+    End Function
+
     Public Shared Sub CloseForms()
         For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
             f.Dispose()

@@ -51,16 +51,12 @@ Public Class ImportTests
             Assert.Contains(Enumerable.Range(cell.Left, cell.Width), Function(x) Enumerable.Range(cell.Top, cell.Height).Any(Function(y) shot.GetPixel(x, y).GetBrightness() < 0.3))
         End Using
 
-        Dim picker As New Timer With {.Interval = 100}
-        AddHandler picker.Tick, Sub()
-                                    Dim k As Pick = AddInHost.OpenForm(Of Pick)()
-                                    If k Is Nothing OrElse Not k.Visible Then Return
-                                    picker.Stop()
-                                    k.trvFolders.SelectedNode = k.trvFolders.Nodes(0).Nodes.Cast(Of TreeNode)().First(Function(n) n.Text = "Contacts")
-                                    k.lblOk.PerformClick()
-                                End Sub
-        picker.Start()
-        imp.btnPick.PerformClick()
+        Using AddInHost.OnShown(Of Pick)(Sub(k)
+                                             k.trvFolders.SelectedNode = k.trvFolders.Nodes(0).Nodes.Cast(Of TreeNode)().First(Function(n) n.Text = "Contacts")
+                                             k.lblOk.PerformClick()
+                                         End Sub)
+            imp.btnPick.PerformClick()
+        End Using
         Assert.Equal("Contacts", imp.txtConfolder.Text)
         imp.lblNext.PerformClick()
         Assert.Equal({"bob@example.com", "carol@example.com", "DAVE@EXAMPLE.ORG", "EVE@EXAMPLE.NET"}, Addresses(host, "Contacts").OrderBy(Function(s) s).ToArray())

@@ -48,18 +48,6 @@ Public Class ProcessTests
         pForm.GetType().GetMethod(pMethod, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(pForm, pArgs)
     End Sub
 
-    ''' <summary>Runs pAct on each visible T the message loop shows (modal windows included), until stopped.</summary>
-    Private Shared Function OnShown(Of T As Form)(ByVal pAct As Action(Of T)) As Timer
-        Dim seen As New HashSet(Of Form)
-        Dim tm As New Timer With {.Interval = 50}
-        AddHandler tm.Tick, Sub()
-                                Dim f = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(x) x.Visible AndAlso Not seen.Contains(x))
-                                If f IsNot Nothing Then seen.Add(f) : pAct(f)
-                            End Sub
-        tm.Start()
-        Return tm
-    End Function
-
     ''' <summary>Answers every message box (Mono's MessageBoxForm) with Yes / OK.</summary>
     Private Shared Function AnswerYes() As Timer
         Dim tm As New Timer With {.Interval = 50}
@@ -98,7 +86,7 @@ Public Class ProcessTests
         Dim host As New AddInHost(Box(inbox).Replace("<Folder Name=""Deleted Items"" DefaultFolder=""DeletedItems"" DefaultItemType=""olMailItem"" />", deleted), New Dictionary(Of String, String) From {{"UnresolvedContact", "F3"}})
         Dim p = Open(host, "Process Updates")
         Dim shown As New List(Of String)
-        Using OnShown(Of Update)(Sub(u)
+        Using AddInHost.OnShown(Of Update)(Sub(u)
                                      shown.Add(Ctl(Of Label)(u, "lblFolder").Text & ":" & Ctl(Of Label)(u, "lblhMobile").Font.Bold & Ctl(Of Label)(u, "lblhBCity").Font.Bold)
                                      Ctl(Of Button)(u, If(shown.Count = 1, "lblupdate", "lblupdateall")).PerformClick()
                                  End Sub)
@@ -126,7 +114,7 @@ Public Class ProcessTests
         File.WriteAllText(Path.Combine(FILE_PATH, "sm011.dat"), String.Join("|", labels) & "|" & vbCrLf)
         Dim p = Open(host, "Process Updates")
         Dim read As String() = Nothing
-        Using OnShown(Of Update)(Sub(u)
+        Using AddInHost.OnShown(Of Update)(Sub(u)
                                      read = Boxes.Select(Function(b) Ctl(Of Control)(u, b).Text).ToArray()
                                      Ctl(Of Button)(u, "lblskip").PerformClick()
                                  End Sub)
@@ -157,7 +145,7 @@ Public Class ProcessTests
                     Reply(BobId, New Dictionary(Of String, String) From {{"Mobile", "555-0199"}})
         Dim host As New AddInHost(Box(inbox), New Dictionary(Of String, String) From {{"B", "14"}})
         Dim p = Open(host, "Process Updates")
-        Using OnShown(Of Update)(Sub(u) Ctl(Of Button)(u, "lblupdateall").PerformClick())
+        Using AddInHost.OnShown(Of Update)(Sub(u) Ctl(Of Button)(u, "lblupdateall").PerformClick())
             Ctl(Of Button)(p, "btnprocess3").PerformClick()
         End Using
 
@@ -245,7 +233,7 @@ Public Class ProcessTests
         Dim host As New AddInHost(Box(Mail("Lunch", "See you at noon")))
         Dim p = Open(host, "Process Updates")
         Dim picks = 0
-        Using OnShown(Of Pick)(Sub(k)
+        Using AddInHost.OnShown(Of Pick)(Sub(k)
                                    picks += 1
                                    Ctl(Of Button)(k, "lblCancel").PerformClick()
                                End Sub)
@@ -253,7 +241,7 @@ Public Class ProcessTests
             Ctl(Of Button)(p, "btnBrowse").PerformClick()
         End Using
         Assert.Equal(2, picks)
-        Using OnShown(Of Pick)(Sub(k)
+        Using AddInHost.OnShown(Of Pick)(Sub(k)
                                    Dim tree = Ctl(Of TreeView)(k, "trvFolders")
                                    tree.SelectedNode = tree.Nodes(0).Nodes.Cast(Of TreeNode)().First(Function(n) n.Text = "Inbox")
                                    Ctl(Of Button)(k, "lblOk").PerformClick()
