@@ -133,7 +133,7 @@ Public Partial Class ColorDialog
         ' does not start another preview.
         _updateInProgress = True
         colorPanel.BackColor = colorToPreview
-        If Not trigger.Equals(textBoxRed) AndAlso Not trigger.Equals(textBoxGreen) AndAlso Not trigger.Equals(textBoxBlue) Then
+        If Not trigger.Equals(textBoxRed.TBox) AndAlso Not trigger.Equals(textBoxGreen.TBox) AndAlso Not trigger.Equals(textBoxBlue.TBox) Then
             textBoxRed.TBox.Text = colorToPreview.R.ToString()
             textBoxGreen.TBox.Text = colorToPreview.G.ToString()
             textBoxBlue.TBox.Text = colorToPreview.B.ToString()
