@@ -57,6 +57,9 @@ Public Class WizardTests
     Public Sub EachChoiceListsItsContactsAsRecipients()
         Dim host As New AddInHost(Mailbox())
         Dim f As Contacts = OpenWizard(host)
+        ' All Folders lists the tree again, the sub-folder still under Contacts.
+        Ctl(Of CheckBox)(f, "chkAllFolders").Checked = True
+        Ctl(Of TreeView)(f, "trvFolders").Nodes(0).Nodes.Cast(Of TreeNode)().First(Function(n) n.Text = "Contacts").Checked = True
         Raise(f, "lblupdate1")
         Raise(f, "lblNext8")
         Assert.Equal({"carl@example.org", "dora@example.org", "emil@example.org", "gina@example.com", "ivan@example.com", "kate@example.com"}, Recipients(f))

@@ -233,6 +233,8 @@ Partial Public Class Contacts
                 mReturnResponse = "221"
                 wns.Shutdown(SocketShutdown.Both)
                 wns.Close()
+            Else
+                wns.Close()
             End If
         Catch ex As Exception
             LogData(ex)
@@ -308,6 +310,7 @@ Partial Public Class Contacts
             Else
                 TextRenderer.DrawText(e.Graphics, dgv(e.ColumnIndex, e.RowIndex).Value.ToString(), drawCellFont, drawCellPoint, Color.Black)
             End If
+            drawCellFont.Dispose()
         Catch ex As Exception
             LogData(ex)
         End Try
@@ -405,6 +408,7 @@ Partial Public Class Contacts
     Private Function IsCode(webb As WebBrowser) As Boolean
         Dim strDivText As String = ""
         Dim strDivHtml As String = ""
+        Dim bolCode As Boolean = False
         Try
             Dim mVisible As Boolean = webb.Visible
             If mVisible = False Then
@@ -415,12 +419,12 @@ Partial Public Class Contacts
                 strDivHtml = webb.Document.Body.InnerHtml
             End If
             If strDivText <> "" Then
-                Return True
+                bolCode = True
             End If
             'Images
             If InStr(UCase(strDivHtml), "<IMG", CompareMethod.Text) > 0 Then
                 ' A header or footer made only of images still counts as content.
-                Return True
+                bolCode = True
             End If
             If mVisible = False Then
                 webb.Visible = False
@@ -428,7 +432,7 @@ Partial Public Class Contacts
         Catch ex As Exception
             LogData(ex)
         End Try
-        Return False
+        Return bolCode
     End Function
 
     ''' <summary>
@@ -670,6 +674,7 @@ Partial Public Class Contacts
                     If folder.Name.ToLower.Contains("cache") = False AndAlso ModCommon.InvalidFolders.Contains(folder.Name.ToLower) = False AndAlso folder.Name.ToLower.Contains("}") = False Then
                         Dim tn1 As New TreeNode(folder.Name)
                         tn1.ImageKey = folder.EntryID
+                        tn1.Name = folder.EntryID
                         tn1.Expand()
                         tn1.ExpandAll()
                         If trnodes.Length > 0 Then
