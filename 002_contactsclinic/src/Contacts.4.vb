@@ -253,7 +253,7 @@ Partial Public Class Contacts
                 Return "<tr><td class='fldstyle' nowrap>" & frmupdaterset.GetFieldReference(intindex) & ": </td>" + _
                         "<td><INPUT " & _
                    "class='fldstyle' " + _
-                   "   onfocus='If(this.value != '') { this.value = '';this.style.color ='#0000FF';}' " + _
+                   "   onfocus=""if(this.value != '') { this.value = '';this.style.color ='#0000FF';}"" " + _
                    "Name=""" & Split(gFields, DELIMETER)(intindex) & """ " + _
                    "Value='[[" & Split(gFields, DELIMETER)(intindex) & "]]' SIZE=60></td></tr>" & vbCrLf
             Else
@@ -559,8 +559,9 @@ Partial Public Class Contacts
         Dim strBack As String = ""
         Dim tcpc As New TcpClient
         Try
-            ' This limit covers writes only. It does not bound Connect or the ReadLine calls.
+            ' These limits cover writes and the ReadLine calls. They do not bound Connect.
             tcpc.SendTimeout = 3000
+            tcpc.ReceiveTimeout = 3000
             tcpc.Connect(hostName, CInt(port))
             Dim sr As New IO.StreamReader(tcpc.GetStream(), System.Text.Encoding.Default)
             strBack = sr.ReadLine()
@@ -580,6 +581,8 @@ Partial Public Class Contacts
         Catch ex As Exception
             Log.LogData(ex)
             Return ex.Message
+        Finally
+            tcpc.Close()
         End Try
     End Function
 
