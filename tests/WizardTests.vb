@@ -154,6 +154,17 @@ Public Class WizardTests
         Ctl(Of TextBox)(f, "txtsource").Text = "<body>Typed header</body>"
         Raise(f, "lblVieww", "OnLinkClicked", New LinkLabelLinkClickedEventArgs(Nothing))
         Assert.Equal("View Swipe Filter", Ctl(Of Button)(f, "lblView").Text)
+        ' The footer's source view goes back to the footer's editor.
+        Dim tabClick As New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)
+        Ctl(Of TabControl)(f, "TabHead").SelectedIndex = 1
+        Raise(f, "TabHead", "OnMouseClick", tabClick)
+        Raise(f, "lblVieww", "OnLinkClicked", New LinkLabelLinkClickedEventArgs(Nothing))
+        Assert.True(Ctl(Of Panel)(f, "pnlfootersource").Visible)
+        Raise(f, "lblVieww", "OnLinkClicked", New LinkLabelLinkClickedEventArgs(Nothing))
+        Assert.False(Ctl(Of Panel)(f, "pnlfootersource").Visible)
+        Assert.True(Ctl(Of Panel)(f, "pnlfootersignature").Visible)
+        Ctl(Of TabControl)(f, "TabHead").SelectedIndex = 0
+        Raise(f, "TabHead", "OnMouseClick", tabClick)
         tabs.SelectedIndex = 2
         Assert.Contains("[[FirstName]]", Preview(f))
         Raise(f, "lblRecNext")

@@ -45,6 +45,7 @@ Partial Public Class Contacts
                     If (writer IsNot Nothing) Then
                         writer.Close()
                     End If
+                    Call LogData(ex)
                 Finally
                     mutexFile.ReleaseMutex()
                 End Try
@@ -67,6 +68,7 @@ Partial Public Class Contacts
                     If (writer IsNot Nothing) Then
                         writer.Close()
                     End If
+                    Call LogData(ex)
                 Finally
                     mutexFile.ReleaseMutex()
                 End Try
@@ -87,8 +89,10 @@ Partial Public Class Contacts
                 PreviewSignature(3, txtsource1.Text)
             End If
             pnlsource.Visible = False
+            pnlfootersource.Visible = False
             EnableTb()
             If pnlsignature.Visible = False Then pnlsignature.Visible = True
+            If pnlfootersignature.Visible = False Then pnlfootersignature.Visible = True
 
             If TabHead.SelectedTab.TabIndex = 0 Then
                 webFooter.Visible = False
@@ -497,12 +501,15 @@ Partial Public Class Contacts
                     If (writer IsNot Nothing) Then
                         writer.Close()
                     End If
+                    Call LogData(ex)
+                    MsgBox(ex.Message, MsgBoxStyle.Critical, "ContactsClinic")
+                    filename = ""
                 Finally
                     mutexFile.ReleaseMutex()
                 End Try
             End If
-            ' A cancelled dialog leaves filename empty, so the stored HeaderFile or FooterFile
-            ' path is kept.
+            ' A cancelled dialog or a failed write leaves filename empty, so the stored HeaderFile or
+            ' FooterFile path is kept.
             If filename = "" Then Exit Sub
             If TabHead.SelectedTab.TabIndex = 0 Then
                 SetOption("HeaderFile", filename)
