@@ -15,6 +15,9 @@ Imports System.Security.Cryptography
 Partial Public Class Contacts
     Inherits System.Windows.Forms.Form
 
+    Private Shared ReadOnly cellRegularFont As Font = New Font("Segoe UI", 9, FontStyle.Regular)
+    Private Shared ReadOnly cellBoldFont As Font = New Font("Segoe UI", 9, FontStyle.Bold)
+
     ''' <summary>
     ''' Ticks the checkbox for each field name found in column 0 of dgvRight. It never unticks, so
     ''' boxes already ticked stay ticked. Option Compare Text makes these Case matches ignore case.
@@ -373,8 +376,8 @@ Partial Public Class Contacts
             Dim formattedText As String = e.FormattedValue.ToString()
             Dim textLength As Integer = formattedText.Length
             Dim pt As Point = New Point(e.CellBounds.X + 5, e.CellBounds.Y)
-            Dim fnt As Font = New Font("Segoe UI", 9, FontStyle.Regular)
-            Dim bigFont As Font = New Font("Segoe UI", 9, FontStyle.Bold)
+            Dim fnt As Font = cellRegularFont
+            Dim bigFont As Font = cellBoldFont
 
             Dim isCelSelected As Boolean
 
@@ -413,6 +416,7 @@ Partial Public Class Contacts
 
             Dim cellVal As String
             cellVal = CType(dgv(3, e.RowIndex).Value, String)
+            If cellVal Is Nothing Then cellVal = ""
             ' When column 3 of this row holds two characters or fewer, every cell of the row is
             ' drawn in bold.
             If cellVal.Length <= 2 Then
@@ -444,8 +448,8 @@ Partial Public Class Contacts
             Dim formattedText As String = e.FormattedValue.ToString()
             Dim textLength As Integer = formattedText.Length
             Dim pt As Point = New Point(e.CellBounds.X + 5, e.CellBounds.Y)
-            Dim fnt As Font = New Font("Segoe UI", 9, FontStyle.Regular)
-            Dim bigFont As Font = New Font("Segoe UI", 9, FontStyle.Bold)
+            Dim fnt As Font = cellRegularFont
+            Dim bigFont As Font = cellBoldFont
 
             Dim isCelSelected As Boolean
 
