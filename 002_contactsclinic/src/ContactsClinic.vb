@@ -230,6 +230,9 @@ Partial Public Class Contacts
         Catch ex As Exception
             Log.LogData(ex)
             Return False
+        Finally
+            msgMail.Dispose()
+            smtpMail.Dispose()
         End Try
 
     End Function
@@ -241,19 +244,22 @@ Partial Public Class Contacts
         Dim smtpMail As New SmtpClient
         Try
             With gSMTP
-                Dim msgMail As New MailMessage(.FromEmail, "test@mail.example", "", "")
-                smtpMail.Host = .SMTPAddress
-                smtpMail.Port = 587
-                smtpMail.EnableSsl = True
-                smtpMail.UseDefaultCredentials = True
-                smtpMail.Credentials = New System.Net.NetworkCredential(.UserID, .Pwd)
-                smtpMail.Send(msgMail)
+                Using msgMail As New MailMessage(.FromEmail, "test@mail.example", "", "")
+                    smtpMail.Host = .SMTPAddress
+                    smtpMail.Port = 587
+                    smtpMail.EnableSsl = True
+                    smtpMail.UseDefaultCredentials = True
+                    smtpMail.Credentials = New System.Net.NetworkCredential(.UserID, .Pwd)
+                    smtpMail.Send(msgMail)
+                End Using
 
                 Return "fine"
             End With
         Catch ex As Exception
             Log.LogData(ex)
             Return ex.Message
+        Finally
+            smtpMail.Dispose()
         End Try
     End Function
     ''' <summary>
