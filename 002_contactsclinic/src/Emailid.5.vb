@@ -56,7 +56,9 @@ Partial Public Class Emailid
     End Sub
 
     Private Sub pnlbottomCache_Paint(sender As Object, e As PaintEventArgs) Handles pnlbottomCache.Paint
-        e.Graphics.DrawRectangle(New Pen(Color.LightGray, 1), New Rectangle(pnlbottomCache.Left, 0, pnlbottomCache.Width - 1, pnlbottomCache.Height - 1))
+        Using borderPen As New Pen(Color.LightGray, 1)
+            e.Graphics.DrawRectangle(borderPen, New Rectangle(0, 0, pnlbottomCache.Width - 1, pnlbottomCache.Height - 1))
+        End Using
     End Sub
 
     Private Sub lblDeleteWords_Click(sender As System.Object, e As System.EventArgs) Handles lblDeleteWords.Click
@@ -81,7 +83,7 @@ Partial Public Class Emailid
                 ' closing only hides the form, reopening it does not reload the text.
                 If mbolLoad = False Then
                     ' The Pre element keeps the line breaks and spacing of GSTRCONTS.
-                    _htmlDocument.body.innerHTML = "<Pre><Font face=verdana size=1>" & GSTRCONTS & "</Font></Pre>"
+                    _htmlDocument.body.innerHTML = "<Pre><Font face=verdana size=1>" & System.Net.WebUtility.HtmlEncode(GSTRCONTS) & "</Font></Pre>"
                     mbolLoad = True
                 End If
             Catch ex As Exception
@@ -110,6 +112,11 @@ Partial Public Class Emailid
             lblTotVal.Visible = True
         Catch ex As System.Exception
             Log.LogData(ex)
+            lblRefresh.Enabled = True
+            lblOk.Enabled = True
+            lblcancel.Enabled = True
+            lblTotContacts.Visible = True
+            lblTotVal.Visible = True
         End Try
     End Sub
 
@@ -127,9 +134,9 @@ Partial Public Class Emailid
             ' An existing UpdaterSet instance is reused for as long as the field holds one.
             If frmupdaterset Is Nothing Then
                 frmupdaterset = New UpdaterSet
-                frmupdaterset.ShowDialog()
                 AddHandler frmupdaterset.FormClosed, AddressOf updatersetformclosed
-                frmupdaterset.BringToFront()
+                frmupdaterset.ShowDialog()
+                If frmupdaterset IsNot Nothing Then frmupdaterset.BringToFront()
             Else
                 frmupdaterset.ShowDialog()
                 frmupdaterset.BringToFront()
