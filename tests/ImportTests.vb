@@ -133,4 +133,21 @@ Public Class ImportTests
         Assert.Empty(frm.dgvContacts.Rows)
         Assert.True(frm.pnlNoFound.Visible)
     End Sub
+
+    <Fact>
+    Public Sub SearchInvalidEmailsRemovesFromTheGroupOfItsOwnFolderWhenAnotherNameEndsTheSame()
+        Dim host As New AddInHost(String.Format(Box.Replace("Friends", "Best Contacts"),
+            "<Item Class=""IPM.Contact"" FirstName=""John"" Email1Address=""john@"" />",
+            "<Item Class=""IPM.Contact"" FirstName=""Mary"" Email1Address=""mary at example.org"" />"))
+        host.Click("Search Invalid Emails")
+        Dim frm As InvalidMails = AddInHost.OpenForm(Of InvalidMails)()
+        frm.trvConFolders.Nodes(0).Nodes(0).Checked = True
+        frm.lblNext.PerformClick()
+        frm.dgvContacts.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells(1).Value) = "mary at example.org").Cells(0).Value = "0"
+        Using AddInHost.OnShown(Of Form)(Sub(f) If f.GetType().Name = "MessageBoxForm" Then f.DialogResult = DialogResult.Yes)
+            frm.lblRemove.PerformClick()
+        End Using
+        Assert.Equal({"Best Contacts (1)", "mary at example.org"}, frm.dgvContacts.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells(1).Value)).ToArray())
+        Assert.Empty(Addresses(host, "Contacts"))
+    End Sub
 End Class

@@ -198,11 +198,11 @@ Public Class InvalidMails
                     objItem = olNS.GetItemFromID(dgvContacts.Rows(ir).Tag)
                     objItem.Delete()
                     Dim folder As String = dgvContacts.Rows(ir).Cells(5).Value
-                    ' The group row is found by the folder name followed by " (" in its caption,
-                    ' and the first such row wins.
+                    ' The group row is the header ("G") row whose folder name matches, and the
+                    ' first such row wins.
                     Dim FoundRow As DataGridViewRow = dgvContacts.Rows _
                         .Cast(Of DataGridViewRow)() _
-                        .Where(Function(r) r.Cells(1).Value.ToString().Contains(folder & " (")) _
+                        .Where(Function(r) r.Cells(4).Value = "G" AndAlso folder.Equals(r.Cells(5).Value)) _
                         .FirstOrDefault()
                     If FoundRow IsNot Nothing Then
                         ' A group row's Tag holds how many contact rows it still heads. Its
@@ -215,10 +215,8 @@ Public Class InvalidMails
 
                     If FoundRow IsNot Nothing Then
                         If Groupwisecount = 0 Then
+                            If FoundRow.Index < ir Then ir -= 1
                             dgvContacts.Rows.Remove(FoundRow)
-                            ' The group row stood just above this one, so the next row to visit
-                            ' has moved down by one too.
-                            ir -= 1
                         Else
                             ' Rebuild the caption from the text before the first "(", so "Contacts
                             ' (3)" becomes "Contacts (2)". The Tag is then set to match.
@@ -355,6 +353,7 @@ Public Class InvalidMails
                     ' Pumps messages for every contact so the progress bar repaints and the Cancel
                     ' click in lblNext_Click can run during the scan.
                     Application.DoEvents()
+                    If mcancel Then Exit For
                     Dim Emailaddress As String = Trim(CustNames.Email1Address)
                     eAddress = ""
                     ' A contact is listed when its trimmed Email1Address is empty or when
@@ -420,6 +419,7 @@ Public Class InvalidMails
     Private Sub AddInvalidcontactschild(ByVal node As Windows.Forms.TreeNode)
         Try
             For Each tnode As Windows.Forms.TreeNode In node.Nodes
+                If mcancel Then Exit For
                 If tnode.Checked Then
                     AddInvalidcontacts(tnode)
                 End If
@@ -446,6 +446,7 @@ Public Class InvalidMails
             dgvContacts.Rows.Clear()
             For Each node As Windows.Forms.TreeNode In trvConFolders.Nodes
                 Application.DoEvents()
+                If mcancel Then Exit For
                 If node.Checked Then
                     AddInvalidcontacts(node)
                 End If
@@ -503,7 +504,7 @@ Public Class InvalidMails
             Dim celltext As String = e.FormattedValue.ToString()
             Dim cellWidth As Integer = celltext.Length
             Dim P1 As Point = New Point(e.CellBounds.X + 5, e.CellBounds.Y)
-            Dim F1 As Font = New Font("Segoe UI", 9, FontStyle.Regular)
+            Static F1 As Font = New Font("Segoe UI", 9, FontStyle.Regular)
             ' Row index -1 is the header row, which draws the column's HeaderText.
             If e.RowIndex = -1 Then
                 TextRenderer.DrawText(e.Graphics, dgv.Columns(e.ColumnIndex).HeaderText, F1, P1, Color.Black)
