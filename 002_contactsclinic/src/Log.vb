@@ -14,6 +14,7 @@ Public Class Log
     Private Shared mutexFile As Mutex
     Shared key As Byte() = New Byte() {}
     Shared IV As Byte() = {&H0, &H0, &H0, &H0, &H0, &H0, &H0, &H0}
+    Private Shared ReadOnly _SharedRnd As Random = New Random()
 
     Public Shared Function ReadFile(fname As String) As String
 
@@ -126,7 +127,7 @@ Public Class Log
             'Now you can query the random object as many times as 
             'you want, from zero to _MaxSize
             'The object that generates random numbers
-            Dim _Rnd As Random = New Random()
+            Dim _Rnd As Random = _SharedRnd
 
 
             'A 6 letter/digit string built at random
