@@ -280,7 +280,9 @@ Public Module ModCommon
       sFolderdata = GetFileData(pFilename)
       If sFolderdata <> "" Then
         sFolderdata = Replace(sFolderdata, vbCrLf & vbCrLf, vbCrLf)
-        sFolderdata = Replace(sFolderdata, vbCrLf & vbCrLf, "")
+        Do While InStr(sFolderdata, vbCrLf & vbCrLf) > 0
+          sFolderdata = Replace(sFolderdata, vbCrLf & vbCrLf, vbCrLf)
+        Loop
         If Mid(Trim(sFolderdata), 1, 2) = vbCrLf Then sFolderdata = Mid(sFolderdata, 3)
         If Right(Trim(sFolderdata), 2) = vbCrLf Then sFolderdata = Left(Trim(sFolderdata), Len(sFolderdata) - 2)
         If sFolderdata <> "" Then
@@ -524,13 +526,14 @@ Public Module ModCommon
   ''' it, the error is logged and nothing is stored.
   ''' </summary>
   Sub SaveMySetting(pMode As String, pStrVal As String)
+    Dim rgKey As Microsoft.Win32.RegistryKey = Nothing
+    Dim rgNewKey As Microsoft.Win32.RegistryKey = Nothing
     Try
-      Dim rgKey As Microsoft.Win32.RegistryKey
       rgKey = Microsoft.Win32.Registry.LocalMachine
       ' use the openSubKey to find the entry...pass writable param as true
       ' or use rgKey.CreateSubKey(...) to write the new entry
       rgKey = rgKey.OpenSubKey("Software\Microsoft", True)
-      Dim rgNewKey = rgKey.OpenSubKey(pMode, True)
+      rgNewKey = rgKey.OpenSubKey(pMode, True)
       If rgNewKey Is Nothing Then
         ' does not exist so create it
         rgNewKey = rgKey.CreateSubKey(pMode)
@@ -541,9 +544,11 @@ Public Module ModCommon
       End If
 
       ' make sure you close the entry when finished...
-      rgKey.Close()
     Catch ex As Exception
       Log.LogData(ex)
+    Finally
+      If rgNewKey IsNot Nothing Then rgNewKey.Close()
+      If rgKey IsNot Nothing Then rgKey.Close()
     End Try
   End Sub
 
