@@ -85,7 +85,7 @@ Public Class Pick
             For Each olmap In pOlmap.Folders
                 ' Compared directly with Outlook's DefaultItemType, so enuItemType values 0 and 2
                 ' must stay equal to Outlook's olMailItem and olContactItem.
-                If olmap.DefaultItemType = enuItemIndex Then
+                If enuItemIndex = enuItemType.All OrElse olmap.DefaultItemType = enuItemIndex Then
                     If olmap.Name.ToLower().Contains("cache") OrElse InvalidFolders.Contains(olmap.Name.ToLower()) Then
                         '' not to be loaded in list folders 
                         Continue For
@@ -144,7 +144,7 @@ Public Class Pick
             End If
 
             For Each olmap In pOlmap.Folders
-                If olmap.DefaultItemType = enuItemIndex Then
+                If enuItemIndex = enuItemType.All OrElse olmap.DefaultItemType = enuItemIndex Then
                     If olmap.Name.ToLower().Contains("cache") OrElse InvalidFolders.Contains(olmap.Name.ToLower()) Then
                         '' not to be loaded in list folders 
                         Continue For
