@@ -30,19 +30,24 @@ Public Class SMTPSettings
             message.IsBodyHtml = True
             message.Body = body
 
-            client.Host = "smtp.gmail.com"
-            client.Port = 587
+            client.Host = gSMTP.SMTPAddress
+            client.Port = CInt(gSMTP.SMTPPort)
             client.EnableSsl = True
             client.UseDefaultCredentials = True
             ' Credentials must be set after UseDefaultCredentials, since setting that property to
             ' True replaces the credentials.
-            client.Credentials = New NetworkCredential("mailer@contacts.example", "YOUR_SMTP_PASSWORD")
+            If gSMTP.Authentication = "1" Then
+                client.Credentials = New NetworkCredential(gSMTP.UserID, gSMTP.Pwd)
+            End If
             client.Send(message)
 
             SendMail = "Successful<BR>"
         Catch ex As Exception
             SendMail = ex.Message
 
+        Finally
+            message.Dispose()
+            client.Dispose()
         End Try
 
     End Function
@@ -64,7 +69,10 @@ Public Class SMTPSettings
         End Try
     End Sub
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
-        SendMail("mailer@contacts.example", "mailer@contacts.example", "", "subject", "body")
+        Dim result As String = SendMail("mailer@contacts.example", "mailer@contacts.example", "", "subject", "body")
+        If result <> "Successful<BR>" Then
+            MsgBox(result, MsgBoxStyle.Critical, "ContactsClinic")
+        End If
     End Sub
 
     Private Sub chkAuth_CheckedChanged(sender As Object, e As EventArgs) Handles chkAuth.CheckedChanged
