@@ -49,6 +49,7 @@ Public Class SwipeTests
         host.Click("Swipe Mails")
         Assert.Equal({"AF From Field(1)", "AFS frank@new.com", "BT To Field(1)", "BTS george@new.com", "CC CC Field(1)", "CCS carol@new.com", "DM Mail Content(2)"}, Swiped().Take(7))
         Assert.Equal({"DMS dave@new.com", "DMS erin@new.com"}, Swiped().Skip(7).OrderBy(Function(s) s))
+        Assert.Equal("Swiped Email IDs : 5", OlClinicStatus.Caption)
     End Sub
 
     <Fact>

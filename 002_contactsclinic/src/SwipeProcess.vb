@@ -24,6 +24,7 @@ Public Class SwipeProcess
     Public mSwipedURL As String
     Public mSwipedBody As String
     Private Mbolsplash As Boolean
+    Private mStartedOutlook As Boolean
 
     ''' <summary>
     ''' Browser entry point. The trial check and the Outlook attach run only when FILE_PATH is still
@@ -60,6 +61,7 @@ Public Class SwipeProcess
 
                     If ModCommon.olApp Is Nothing Then
                         ModCommon.olApp = New Microsoft.Office.Interop.Outlook.Application
+                        mStartedOutlook = True
                     End If
                     ModCommon.olNs = ModCommon.olApp.GetNamespace("MAPI")
                 End If
@@ -515,20 +517,18 @@ Public Class SwipeProcess
 
     Private Sub tmrDelay_Tick(sender As Object, e As EventArgs) Handles tmrDelay.Tick
         Try
+            ' Stopping first makes the timer fire once per form, also while the scan pumps messages.
+            tmrDelay.Stop()
             If tmrDelay.Tag = "1" Then
                 SwipeProcessFromIE()
 
             Else
-                ' BeginInvoke lets this handler return and stop the timer before the long scan
-                ' runs.
+                ' BeginInvoke lets this handler return before the long scan runs.
                 Me.BeginInvoke(New MethodInvoker(Sub()
                                                      ProcessSwipeFolder()
+                                                     If InStr(1, OlClinicStatus.Caption, "Processing") > 0 Or InStr(1, OlClinicStatus.Caption, "Selected") > 0 Then ModCommon.SetCaptionString("Swiped Email IDs : " & (mCounter(0) + mCounter(1) + mCounter(2) + mCounter(3)))
                                                  End Sub))
-
-                If InStr(1, OlClinicStatus.Caption, "Processing") > 0 Or InStr(1, OlClinicStatus.Caption, "Selected") > 0 Then ModCommon.SetCaptionString("Swiped Email IDs : " & (mCounter(0) + mCounter(1) + mCounter(2) + mCounter(3)))
             End If
-            ' Stopping here makes the timer fire once per form.
-            tmrDelay.Stop()
 
         Catch ex As Exception
             Log.LogData(ex)
@@ -746,9 +746,8 @@ Public Class SwipeProcess
     Private Sub SwipeProcess_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         Try
             If tmrDelay.Tag = "1" Then
-                ' In browser mode, Quit is called on whatever Outlook instance olApp holds,
-                ' including one attached to with GetActiveObject.
-                If olApp IsNot Nothing Then olApp.Quit()
+                ' In browser mode, Quit is called only on an Outlook instance this form started.
+                If olApp IsNot Nothing AndAlso mStartedOutlook Then olApp.Quit()
             End If
         Catch ex As Exception
             Log.LogData(ex)
