@@ -37,8 +37,9 @@ Public Class TextAndImageCell
         End Get
         Set(value As Image)
             _imageValue = value
-            ' The value must not be Nothing, because its Size is read.
-            _imageSize = value.Size
+            ' When the value is Nothing, the size comes from the column's image, if any.
+            Dim shownImage As Image = Me.Image
+            _imageSize = If(shownImage Is Nothing, Size.Empty, shownImage.Size)
 
             Dim paddingMidLeft As Padding = Me.InheritedStyle.Padding
 
