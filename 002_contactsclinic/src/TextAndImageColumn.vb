@@ -24,7 +24,7 @@ Public Class TextAndImageColumn
         End Get
         Set(value As Image)
             _imageValue = value
-            _imageSize = value.Size
+            _imageSize = If(value Is Nothing, Size.Empty, value.Size)
 
             Dim paddingMidLeft As Padding = Me.DefaultCellStyle.Padding
             ' Cells that inherit DefaultCellStyle get left padding equal to the image width. A
