@@ -410,6 +410,10 @@ Public NotInheritable Class ThisAddIn
 
         Catch ex As System.Exception
             Log.LogData(ex)
+        Finally
+            If lRegKey IsNot Nothing Then
+                lRegKey.Close()
+            End If
         End Try
     End Function
     ''' <summary>
@@ -506,7 +510,7 @@ Public NotInheritable Class ThisAddIn
     End Sub
     ''' <summary>
     ''' MBOLFIRST stays True for the whole method, so every click handler that checks it does
-    ''' nothing meanwhile. An exception skips the reset and leaves those handlers inert.
+    ''' nothing meanwhile. The flag is reset even when an exception occurs.
     ''' </summary>
     Public Sub CheckCache()
         Try
@@ -529,9 +533,10 @@ Public NotInheritable Class ThisAddIn
                 End If
             End If
 
-            MBOLFIRST = False
         Catch ex As System.Exception
             Log.LogData(ex)
+        Finally
+            MBOLFIRST = False
         End Try
 
     End Sub
@@ -769,7 +774,7 @@ Public NotInheritable Class ThisAddIn
 
             ' Find returns only the first match, so a single call deletes at most one contact. If
             ' nothing matches, nothing happens.
-            Dim contact As ContactItem = TryCast(Me.Application.GetNamespace("MAPI").GetDefaultFolder(OlDefaultFolders.olFolderContacts).Items.Find(String.Format("[LastName]='{0}' AND [FirstName]='{1}'", lastName, firstName)), ContactItem)
+            Dim contact As ContactItem = TryCast(Me.Application.GetNamespace("MAPI").GetDefaultFolder(OlDefaultFolders.olFolderContacts).Items.Find(String.Format("[LastName]='{0}' AND [FirstName]='{1}'", lastName.Replace("'", "''"), firstName.Replace("'", "''"))), ContactItem)
             If contact IsNot Nothing Then
                 contact.Delete()
             End If
@@ -815,7 +820,7 @@ Public NotInheritable Class ThisAddIn
     End Function
 
     Public Function GetContactsFolder() As MAPIFolder
-        Return olNs.Folders
+        Return olNs.GetDefaultFolder(OlDefaultFolders.olFolderContacts)
     End Function
 
     ''' <summary>
@@ -1005,7 +1010,7 @@ L0:
     Public Sub SearchforEmail(ByVal partialAddress As String)
         Dim Contactstring As String = String.Empty
         Dim myfolder As MAPIFolder = Application.ActiveExplorer.Session.GetDefaultFolder(OlDefaultFolders.olFolderContacts)
-        For Each myContact As ContactItem In myfolder.Items()
+        For Each myContact As ContactItem In myfolder.Items().OfType(Of ContactItem)()
             If (myContact.Email1Address IsNot Nothing) Then
                 If (myContact.Email1Address.Contains(partialAddress)) Then
 
