@@ -180,7 +180,7 @@ Public Class Import
             Dim cellTextLen As Integer = cellText.Length
 
             Dim dP As System.Drawing.Point = New System.Drawing.Point(e.CellBounds.X + 5, e.CellBounds.Y)
-            Dim f As New Font("Segoe UI", 9, FontStyle.Regular)
+            Static f As New Font("Segoe UI", 9, FontStyle.Regular)
 
 
             ' A row index of -1 is the header row, which draws only the header caption.

@@ -106,7 +106,7 @@ Public Class UnresolvedMails
             ' Text starts 5 pixels in from the cell's left edge.
             Dim ptText As Point = New Point(e.CellBounds.X + 5, e.CellBounds.Y)
             Dim textSelected As Boolean
-            Dim font As Font = New Font("Segoe UI", 9, FontStyle.Regular)
+            Static font As Font = New Font("Segoe UI", 9, FontStyle.Regular)
             Dim valueType As String
             Dim Flags As TextFormatFlags = TextFormatFlags.EndEllipsis
 
