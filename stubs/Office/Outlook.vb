@@ -1,6 +1,6 @@
 ' Stand-in for Outlook's object model (Microsoft.Office.Interop.Outlook). Outlook cannot run on
 ' this machine, so these classes do the work themselves on a real mailbox kept in ONE XML file.
-' They hold only the members that the add-in (002_contactsclinic) and AutoBackup call, plus what
+' They hold only the members that the add-in (contactsclinic) and AutoBackup call, plus what
 ' the mailbox file and the host program need. This file: enums, Application, NameSpace, Explorer, Inspector, folders,
 ' item collections and tables. OutlookItems.vb holds the items, OutlookMailbox.vb the file.
 '
