@@ -92,8 +92,8 @@ Partial Public Class Contacts
         Try
             If AvailScanCheckBoxes() = True Then
                 ' Headers and checkboxes are rebuilt only when the folder label differs from
-                ' strText or CheckReferesh asks for it. Otherwise the earlier mapping is kept.
-                If lblSelFolder2.Text <> strText Or CheckReferesh() Then
+                ' strText or CheckRefresh asks for it. Otherwise the earlier mapping is kept.
+                If lblSelFolder2.Text <> strText Or CheckRefresh() Then
                     FillcolumnHeaders(PrgScanProcess, False)
                     Checkfields()
                 End If
@@ -106,7 +106,7 @@ Partial Public Class Contacts
         End Try
     End Sub
 
-    Private Sub FillNonUpdatedContacts1(ByVal node As TreeNode)
+    Private Sub FillNonUpdatedContactsOfNode(ByVal node As TreeNode)
         Try
             Dim diff As Date = DateTime.Now.AddMonths(-CType(cboLastUpdated.GetItemText(cboLastUpdated.SelectedItem), Integer))
             Dim folderContacts As System.Collections.Generic.IEnumerable(Of Outlook.ContactItem) = Nothing
@@ -135,7 +135,7 @@ Partial Public Class Contacts
                     Next
                 End If
                 If (CType(trvNode, System.Windows.Forms.TreeNode)).Nodes.Count > 0 Then
-                    FillNonUpdatedContacts1(CType(trvNode, System.Windows.Forms.TreeNode))
+                    FillNonUpdatedContactsOfNode(CType(trvNode, System.Windows.Forms.TreeNode))
                 End If
             Next
         Catch ex As System.Exception
@@ -168,7 +168,7 @@ Partial Public Class Contacts
                     Next
                 End If
                 If trvFolders.Nodes(index).Nodes.Count > 0 Then
-                    FillNonUpdatedContacts1(trvFolders.Nodes(index))
+                    FillNonUpdatedContactsOfNode(trvFolders.Nodes(index))
                 End If
             Next
             lblTotal.Text = "Total contacts : " & cc
@@ -176,7 +176,7 @@ Partial Public Class Contacts
             Log.LogData(ex)
         End Try
     End Sub
-    Private Sub FillUpdateBeforeContacts1(ByVal node As TreeNode)
+    Private Sub FillUpdatedBeforeContactsOfNode(ByVal node As TreeNode)
         Try
             Dim diff As Date = DateTime.Now.AddMonths(-CType(cboLastUpdated.GetItemText(cboLastUpdated.SelectedItem), Integer))
             Dim folderContacts As System.Collections.Generic.IEnumerable(Of Outlook.ContactItem) = Nothing
@@ -202,7 +202,7 @@ Partial Public Class Contacts
                 ' Child nodes are visited whether or not this node is checked, so a checked
                 ' subfolder under an unchecked parent is still scanned.
                 If (CType(trvNode, System.Windows.Forms.TreeNode)).Nodes.Count > 0 Then
-                    FillUpdateBeforeContacts1(CType(trvNode, System.Windows.Forms.TreeNode))
+                    FillUpdatedBeforeContactsOfNode(CType(trvNode, System.Windows.Forms.TreeNode))
                 End If
             Next
         Catch ex As System.Exception
@@ -239,7 +239,7 @@ Partial Public Class Contacts
                     Next
                 End If
                 If trvFolders.Nodes(index).Nodes.Count > 0 Then
-                    FillUpdateBeforeContacts1(trvFolders.Nodes(index))
+                    FillUpdatedBeforeContactsOfNode(trvFolders.Nodes(index))
                 End If
             Next
             ' This is set only after all recursion returns, so the count includes subfolders.

@@ -295,7 +295,7 @@ Partial Public Class Contacts
         End Try
 
     End Sub
-    Private Sub FillScannedListVieww(pPrgBar As ProgressBar, nodee As TreeNode)
+    Private Sub FillScannedListViewOfNode(pPrgBar As ProgressBar, nodee As TreeNode)
         Try
             Dim contactcoll As IEnumerable(Of Outlook.ContactItem) = Nothing, folder As Outlook.MAPIFolder = Nothing
             For Each node As TreeNode In nodee.Nodes
@@ -327,7 +327,7 @@ Partial Public Class Contacts
                 End If
                 ' Recursion walks the whole checked subtree to any depth. Rows from all folders
                 ' append to the same grid, and cc keeps counting across calls.
-                If node.Nodes.Count > 0 Then FillScannedListVieww(pPrgBar, node)
+                If node.Nodes.Count > 0 Then FillScannedListViewOfNode(pPrgBar, node)
             Next
         Catch ex As Exception
             Log.LogData(ex)
@@ -343,7 +343,7 @@ Partial Public Class Contacts
             pPrgBar.Maximum = 1
             pPrgBar.Value = 0
             ' Only top-level nodes are handled here. Nested folders go through
-            ' FillScannedListVieww so that cc, the progress bar and precontacts carry over.
+            ' FillScannedListViewOfNode so that cc, the progress bar and precontacts carry over.
             For Int As Integer = 0 To trvFolders.Nodes.Count - 1
                 If (trvFolders.Nodes(Int).Checked) AndAlso (trvFolders.Nodes(Int).ImageKey <> "") Then
                     folder = olNs.GetFolderFromID(trvFolders.Nodes(Int).ImageKey)
@@ -361,7 +361,7 @@ Partial Public Class Contacts
                         precontacts.Add(contact.EntryID, contact)
                     Next
                 End If
-                If trvFolders.Nodes(Int).Nodes.Count > 0 Then FillScannedListVieww(pPrgBar, trvFolders.Nodes(Int))
+                If trvFolders.Nodes(Int).Nodes.Count > 0 Then FillScannedListViewOfNode(pPrgBar, trvFolders.Nodes(Int))
             Next
             lblTotal.Text = "Total contacts : " & cc
         Catch ex As Exception
@@ -552,7 +552,7 @@ Partial Public Class Contacts
     ''' Returns True when the contact grid must be rebuilt for the fields listed in dgvRight. If an
     ''' exception is caught, the Function ends without Return and yields False.
     ''' </summary>
-    Private Function CheckReferesh() As Boolean
+    Private Function CheckRefresh() As Boolean
         Try
             Dim strRight As String, int As Integer
             strRight = ""

@@ -152,7 +152,7 @@ Partial Public Class Contacts
     ''' <summary>
     ''' Saves each checked, countable row as a contact in pFolder unless its address is already
     ''' there. Either way the row is turned red and unchecked. The address lists are written by
-    ''' AddCheckedContacts1 on every exit except an exception.
+    ''' FinishAddingContacts on every exit except an exception.
     ''' </summary>
     Private Sub AddCheckedContacts(pFolder As Outlook.MAPIFolder, pUpdate As Boolean)
         Dim citem, sitem As Outlook.ContactItem
@@ -178,7 +178,7 @@ Partial Public Class Contacts
                 ' Cancel is checked before each row. Contacts saved so far stay saved, and the
                 ' address lists are still written.
                 If Cancel Then
-                    AddCheckedContacts1(pUpdate)
+                    FinishAddingContacts(pUpdate)
                     Exit Sub
                 End If
                 If dr.Cells(0).Value = "1" Then
@@ -229,7 +229,7 @@ Partial Public Class Contacts
                     End If
                 End If
             Next
-            AddCheckedContacts1(pUpdate)
+            FinishAddingContacts(pUpdate)
 
             Exit Sub
 
@@ -248,7 +248,7 @@ Partial Public Class Contacts
         End Try
     End Function
 
-    Private Sub AddCheckedContacts1(pUpdate As Boolean)
+    Private Sub FinishAddingContacts(pUpdate As Boolean)
         Try
             If GBOLFROMIE = True Then
                 SaveIEcontacts()

@@ -535,7 +535,7 @@ Partial Public Class Contacts
     ''' reply. A multi-line reply such as "250-host" still starts with its three-digit code, so
     ''' callers can check that code.
     ''' </summary>
-    Private Function SenSmtpCmd(ByVal tcpc As TcpClient, ByVal strCmd As String) As String
+    Private Function SendSmtpCmd(ByVal tcpc As TcpClient, ByVal strCmd As String) As String
         Try
             Dim netstr As IO.Stream = tcpc.GetStream()
             strCmd += vbCrLf
@@ -569,12 +569,12 @@ Partial Public Class Contacts
             ' that does not start with digits, throws. The error is then caught and its message is
             ' returned.
             If CType(strBack.Substring(0, 3), Integer) <> 220 Then
-                SenSmtpCmd(tcpc, "QUIT")
+                SendSmtpCmd(tcpc, "QUIT")
                 Return 0 & vbTab & "SMTP server does not exist"
             End If
-            strBack = SenSmtpCmd(tcpc, "EHLO " + hostName)
+            strBack = SendSmtpCmd(tcpc, "EHLO " + hostName)
             If CType(strBack.Substring(0, 3), Integer) <> 250 Then
-                SenSmtpCmd(tcpc, "QUIT")
+                SendSmtpCmd(tcpc, "QUIT")
                 Return 0 & vbTab & "EHLO Command not complete, the port may not provide SMTP service"
             End If
             Return "fine"

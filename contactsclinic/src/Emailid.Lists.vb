@@ -158,7 +158,7 @@ GoNext:
     ''' <summary>
     ''' Pass False to lock every tab and the OK button together, and True to release them.
     ''' </summary>
-    Public Sub IniCatch(ByVal b As Boolean)
+    Public Sub EnableTabs(ByVal b As Boolean)
         Try
             TabOwnEmails.Enabled = b
             TabSwipeFilters.Enabled = b

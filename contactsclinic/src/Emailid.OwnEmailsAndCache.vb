@@ -290,7 +290,7 @@ Partial Public Class Emailid
             ShowContacts()
             mbolLoad = True
             IO.File.Delete(FILE_PATH & "\SM009.dat")
-            IniCatch(False)
+            EnableTabs(False)
             lblTotContacts.Visible = False
             lblTotVal.Visible = False
             ' BeginInvoke queues LoadCache to run after this handler returns, so the rest of this
@@ -332,7 +332,7 @@ Partial Public Class Emailid
             Dim objFolder As Outlook.Folder
             For Each objFolder In olNs.Folders
                 ' The cancel flag is checked once per top-level folder; the contacts gathered so
-                ' far are saved and loaded, but IniCatch(True) is not called on this path.
+                ' far are saved and loaded, but EnableTabs(True) is not called on this path.
                 If mcancel = True Then
                     mcancel = False
                     lblFolder.Text = ""
@@ -392,7 +392,7 @@ Partial Public Class Emailid
             prgCache.Visible = False
             Me.Cursor = Cursors.Arrow
             objFolder = Nothing
-            IniCatch(True)
+            EnableTabs(True)
         Catch ex As Exception
             LogData(ex)
         End Try

@@ -241,7 +241,7 @@ Public Class InvalidMails
     ''' <summary>
     ''' This returns no value; its result is accumulated in the lcount field.
     ''' </summary>
-    Private Function GetSelectedCountt(ByVal node As Windows.Forms.TreeNode) As Integer
+    Private Function GetSelectedCountOfNode(ByVal node As Windows.Forms.TreeNode) As Integer
         Try
             For Each tnode In node.Nodes
 
@@ -250,7 +250,7 @@ Public Class InvalidMails
                     lcount = lcount + 1
                 Else
                     If tnode.Nodes.Count > 0 Then
-                        Call GetSelectedCountt(tnode)
+                        Call GetSelectedCountOfNode(tnode)
                     End If
                 End If
 
@@ -269,7 +269,7 @@ Public Class InvalidMails
                     lcount = lcount + 1
                 Else
                     If node.Nodes.Count > 0 Then
-                        Call GetSelectedCountt(node)
+                        Call GetSelectedCountOfNode(node)
                     End If
                 End If
             Next
@@ -302,7 +302,7 @@ Public Class InvalidMails
             If lblNofound.Tag = "1" Then
                 lblNext.Text = "      Cancel"
                 mcancel = False
-                SeachInvalidContacts(lSelFoldersCount)
+                SearchInvalidContacts(lSelFoldersCount)
                 lblNext.Text = "     Next"
                 ' The form closes if PrgProcess.Tag was set to "1" after being cleared at the
                 ' start of this handler.
@@ -382,7 +382,7 @@ Public Class InvalidMails
                             End With
                             ' lcount is shared with GetSelectedCount. Here it counts the invalid
                             ' rows added for this one folder, so it must be 0 on entry.
-                            ' SeachInvalidContacts resets it before the first folder, and the
+                            ' SearchInvalidContacts resets it before the first folder, and the
                             ' header step below resets it after each folder that had hits.
                             lcount = lcount + 1
 
@@ -391,7 +391,7 @@ Public Class InvalidMails
                     PrgProcess.Value = PrgProcess.Value + 1
                 Next
             End If
-            ' The header row is appended after its contacts. The sort in SeachInvalidContacts then
+            ' The header row is appended after its contacts. The sort in SearchInvalidContacts then
             ' moves it above them.
             If lcount > 0 Then
                 Dim OutlookDataGridViewRow As DataGridViewRow
@@ -433,7 +433,7 @@ Public Class InvalidMails
         End Try
     End Sub
 
-    Private Sub SeachInvalidContacts(ByVal lSelFoldersCount As Integer)
+    Private Sub SearchInvalidContacts(ByVal lSelFoldersCount As Integer)
         Try
             ' The tree is disabled so that checks cannot change while the folders are scanned.
             trvConFolders.Enabled = False

@@ -112,7 +112,7 @@ Public Class Pick
 
                     End If
                     If olmap.Folders.Count > 0 Then
-                        LoadOutlookSubFolderss(olmap, pOlmap.EntryID)
+                        LoadOutlookSubFolderChildren(olmap, pOlmap.EntryID)
                     End If
                 End If
             Next
@@ -123,7 +123,7 @@ Public Class Pick
     ''' <summary>
     ''' Does not recurse, so the tree shows at most two folder levels below each store.
     ''' </summary>
-    Private Sub LoadOutlookSubFolderss(pOlmap As Outlook.MAPIFolder, parentId As String)
+    Private Sub LoadOutlookSubFolderChildren(pOlmap As Outlook.MAPIFolder, parentId As String)
         Try
             Dim olmap As Outlook.MAPIFolder
             Dim trv As TreeNode = Nothing

@@ -44,7 +44,7 @@ Public Class SwipeProcess
                 ModCommon.SetContactsClinicFolderPath()
                 ConfigOpt.Initialize(IO.Path.Combine(ModCommon.FILE_PATH, "ContactsClinic.cfg"))
                 ModCommon.SwipeCount = ConfigOpt.GetOption("A", "0")
-                ' Tag "1" marks browser mode. The Tick handler, ProcessSwipeFolder1 and
+                ' Tag "1" marks browser mode. The Tick handler, ShowSwipeResult and
                 ' FormClosing all branch on it. The scan starts when the 2000 ms timer first
                 ' ticks.
                 InitiateFromIE()
@@ -307,7 +307,7 @@ Public Class SwipeProcess
 
             Next
 
-            ProcessSwipeFolder1()
+            ShowSwipeResult()
 
         Catch ex As System.Exception
             Log.LogData(ex)
@@ -315,7 +315,7 @@ Public Class SwipeProcess
 
     End Sub
 
-    Private Sub ProcessSwipeFolder1()
+    Private Sub ShowSwipeResult()
         Try
             If prbprog.Value > 4275 Then prbprog.Value = 4275
 
