@@ -14,6 +14,8 @@ Public Class Log
     Private Shared mutexFile As Mutex
     Shared key As Byte() = New Byte() {}
     Shared IV As Byte() = {&H0, &H0, &H0, &H0, &H0, &H0, &H0, &H0}
+    ' The one object that generates random numbers, so that IDs asked for within the same clock
+    ' tick still differ.
     Private Shared ReadOnly _SharedRnd As Random = New Random()
 
     Public Shared Function ReadFile(fname As String) As String
@@ -126,8 +128,6 @@ Public Class Log
 
             'Now you can query the random object as many times as 
             'you want, from zero to _MaxSize
-            'The object that generates random numbers
-            Dim _Rnd As Random = _SharedRnd
 
 
             'A 6 letter/digit string built at random
@@ -137,7 +137,7 @@ Public Class Log
             For i As Integer = 1 To 6
 
                 ' The upper bound is exclusive, so r is 0 to 35 and always a valid index.
-                Dim r As Integer = _Rnd.[Next](_MinNum, CInt(_MaxSize))
+                Dim r As Integer = _SharedRnd.[Next](_MinNum, CInt(_MaxSize))
 
                 sb.Append(_ValidCharacters.Substring(r, 1))
 

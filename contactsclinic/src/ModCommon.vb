@@ -543,10 +543,10 @@ Public Module ModCommon
         rgNewKey.SetValue(pMode, pStrVal)
       End If
 
-      ' make sure you close the entry when finished...
     Catch ex As Exception
       Log.LogData(ex)
     Finally
+      ' make sure you close the entry when finished...
       If rgNewKey IsNot Nothing Then rgNewKey.Close()
       If rgKey IsNot Nothing Then rgKey.Close()
     End Try
