@@ -246,7 +246,7 @@ Partial Public Class Contacts
             With gSMTP
                 Using msgMail As New MailMessage(.FromEmail, "test@mail.example", "", "")
                     smtpMail.Host = .SMTPAddress
-                    smtpMail.Port = 587
+                    smtpMail.Port = .SMTPPort
                     smtpMail.EnableSsl = True
                     smtpMail.UseDefaultCredentials = True
                     smtpMail.Credentials = New System.Net.NetworkCredential(.UserID, .Pwd)
