@@ -300,8 +300,7 @@ Partial Public Class Contacts
             ' Location in which to draw string
             Dim drawCellPoint = New Point(e.CellBounds.X + 10, e.CellBounds.Y + 2)
             ' Font
-            Dim drawCellFont = New System.Drawing.Font("Segoe UI", 9, _
-             FontStyle.Regular)
+            Dim drawCellFont = cellRegularFont
             Dim szRightClick As Size = TextRenderer.MeasureText(dgv(e.ColumnIndex, e.RowIndex).Value, drawCellFont)
             Dim ifBkgCellSel As Boolean = dgv(e.ColumnIndex, e.RowIndex).Selected
 
@@ -310,7 +309,6 @@ Partial Public Class Contacts
             Else
                 TextRenderer.DrawText(e.Graphics, dgv(e.ColumnIndex, e.RowIndex).Value.ToString(), drawCellFont, drawCellPoint, Color.Black)
             End If
-            drawCellFont.Dispose()
         Catch ex As Exception
             LogData(ex)
         End Try

@@ -105,13 +105,9 @@ Partial Public Class Emailid
             ' so it runs after SaveEmailsToFile and after the controls below are enabled again.
             Me.BeginInvoke(New MethodInvoker(AddressOf LoadCache))
             SaveEmailsToFile()
-            lblRefresh.Enabled = True
-            lblOk.Enabled = True
-            lblcancel.Enabled = True
-            lblTotContacts.Visible = True
-            lblTotVal.Visible = True
         Catch ex As System.Exception
             Log.LogData(ex)
+        Finally
             lblRefresh.Enabled = True
             lblOk.Enabled = True
             lblcancel.Enabled = True

@@ -5,6 +5,9 @@ Imports Microsoft.Office.Interop
 Partial Public Class Emailid
     Inherits System.Windows.Forms.Form
 
+    ' The one font of the list grids' cell text, shared by every paint.
+    Private Shared ReadOnly cellfont As New Font("Segoe UI", 9F, FontStyle.Regular)
+
     Private Function LoadTools()
         Try
             If ThisAddIn.Instance IsNot Nothing Then
@@ -61,7 +64,6 @@ Partial Public Class Emailid
             ' The text starts 20 pixels in, leaving room for the 12 by 12 icon drawn 2 pixels from
             ' the left edge.
             Dim textLocation As New Point(e.CellBounds.X + 20, e.CellBounds.Y + 2)
-            Static cellfont As New Font("Segoe UI", 9F, FontStyle.Regular)
             Dim stringSize As Size = TextRenderer.MeasureText(dgv(e.ColumnIndex, e.RowIndex).Value, cellfont)
             Dim selected As Boolean = dgv(e.ColumnIndex, e.RowIndex).Selected
             Dim istag As String = dgv(0, e.RowIndex).Tag
@@ -88,7 +90,6 @@ Partial Public Class Emailid
             Dim cellText As String = e.FormattedValue.ToString()
             Dim textLength As Integer = cellText.Length
             Dim textLocation As New Point(e.CellBounds.X + 10, e.CellBounds.Y + 2)
-            Static cellfont As New Font("Segoe UI", 9F, FontStyle.Regular)
             Dim stringSize As Size = TextRenderer.MeasureText(dgv(e.ColumnIndex, e.RowIndex).Value, cellfont)
             Dim selected As Boolean = dgv(e.ColumnIndex, e.RowIndex).Selected
             If selected = True Then
@@ -106,7 +107,6 @@ Partial Public Class Emailid
             Dim cellText As String = e.FormattedValue.ToString()
             Dim textLength As Integer = cellText.Length
             Dim textLocation As New Point(e.CellBounds.X + 10, e.CellBounds.Y + 2)
-            Static cellfont As New Font("Segoe UI", 9F, FontStyle.Regular)
             Dim stringSize As Size = TextRenderer.MeasureText(dgv(e.ColumnIndex, e.RowIndex).Value, cellfont)
             Dim selected As Boolean = dgv(e.ColumnIndex, e.RowIndex).Selected
             If selected = True Then
@@ -124,7 +124,6 @@ Partial Public Class Emailid
             Dim cellText As String = e.FormattedValue.ToString()
             Dim textLength As Integer = cellText.Length
             Dim textLocation As New Point(e.CellBounds.X + 10, e.CellBounds.Y + 2)
-            Static cellfont As New Font("Segoe UI", 9F, FontStyle.Regular)
             Dim stringSize As Size = TextRenderer.MeasureText(dgv(e.ColumnIndex, e.RowIndex).Value, cellfont)
             Dim selected As Boolean = dgv(e.ColumnIndex, e.RowIndex).Selected
             If selected = True Then
@@ -143,7 +142,6 @@ Partial Public Class Emailid
             Dim cellText As String = e.FormattedValue.ToString()
             Dim textLength As Integer = cellText.Length
             Dim textLocation As New Point(e.CellBounds.X + 5, e.CellBounds.Y + 2)
-            Static cellfont As New Font("Segoe UI", 9F, FontStyle.Regular)
             Dim tagData As New TextAndImageCell()
             tagData = dgv(0, e.RowIndex)
             Dim stringSize As Size = TextRenderer.MeasureText(dgv(e.ColumnIndex, e.RowIndex).Value, cellfont)

@@ -279,7 +279,6 @@ Public Module ModCommon
       Dim sFolderdata As String = ""
       sFolderdata = GetFileData(pFilename)
       If sFolderdata <> "" Then
-        sFolderdata = Replace(sFolderdata, vbCrLf & vbCrLf, vbCrLf)
         Do While InStr(sFolderdata, vbCrLf & vbCrLf) > 0
           sFolderdata = Replace(sFolderdata, vbCrLf & vbCrLf, vbCrLf)
         Loop
