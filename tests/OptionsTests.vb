@@ -173,7 +173,7 @@ Public Class OptionsTests
         AddInHost.Pump(3000, Function() GSTRCONTS <> "")
         Assert.Equal(expected, Lines("SM009.dat"))
 
-        File.AppendAllText(Path.Combine(FILE_PATH, "SM009.dat"), "new@example.com" & vbCrLf)
+        File.AppendAllText(Path.Combine(FILE_PATH, "SM009.dat"), vbCrLf & vbCrLf & "new@example.com" & vbCrLf)
         GSTRCONTS = ""
         AddInHost.Restart()
         Assert.Equal(expected.Concat({"new@example.com"}), GSTRCONTS.Split({vbCrLf}, StringSplitOptions.RemoveEmptyEntries))

@@ -124,6 +124,49 @@ Public Class WizardTests
         Assert.Equal({"dora@example.org"}, Recipients(f))
     End Sub
 
+    <Fact>
+    Public Sub BackToTheSameChoiceKeepsTheTicksAndAnotherChoiceOrFieldReloads()
+        Dim f As Contacts = OpenWizard(New AddInHost(Mailbox()))
+        Raise(f, "lblUpdate2")
+        Dim grid As DataGridView = Ctl(Of DataGridView)(f, "dgvContacts")
+        grid.Rows(4).Cells(1).Value = 1
+        Dim one As String() = Ticked(grid)
+        Raise(f, "lblBack6")
+        Raise(f, "lblUpdate2")
+        Assert.Equal(one, Ticked(grid))
+        ' Updated-before in between lists its own three, then the first choice all six again.
+        Raise(f, "lblBack6")
+        Raise(f, "lblUpdate4")
+        Assert.Equal(3, grid.RowCount)
+        Raise(f, "lblBack6")
+        Raise(f, "lblUpdate2")
+        Assert.Equal(6, grid.RowCount)
+
+        ' Chosen fields: the same field again keeps the ticks, a field swapped for another gets its column.
+        Raise(f, "lblBack6")
+        Raise(f, "lblUpdate3")
+        Dim left As DataGridView = Ctl(Of DataGridView)(f, "dgvLeft")
+        Dim right As DataGridView = Ctl(Of DataGridView)(f, "dgvRight")
+        left.ClearSelection()
+        left.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells(0).Value) = "CompanyName").Selected = True
+        Raise(f, "lblAdd")
+        Raise(f, "lblNext")
+        grid.Rows(1).Cells(1).Value = 1
+        one = Ticked(grid)
+        Raise(f, "lblBack6")
+        Raise(f, "lblNext")
+        Assert.Equal(one, Ticked(grid))
+        Raise(f, "lblBack6")
+        right.Rows(0).Selected = True
+        Raise(f, "lblRemove")
+        left.ClearSelection()
+        left.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells(0).Value) = "LastName").Selected = True
+        Raise(f, "lblAdd")
+        Raise(f, "lblNext")
+        Assert.True(grid.Columns.Contains("LastName"))
+        Assert.False(grid.Columns.Contains("CompanyName"))
+    End Sub
+
     Private Shared Function Ticked(ByVal grid As DataGridView) As String()
         Return grid.Rows.Cast(Of DataGridViewRow)().Where(Function(r) CStr(r.Cells(1).Value) = "1").Select(Function(r) CStr(r.Cells(2).Value)).ToArray()
     End Function

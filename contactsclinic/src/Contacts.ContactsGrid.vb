@@ -160,9 +160,10 @@ Partial Public Class Contacts
                 col3.ReadOnly = True
                 col3.Width = 150
                 dgvContacts.Columns.Add(col3)
-                ' Records which folder selection the fixed-layout grid was built for.
-                ' lblUpdate2_Click compares it to skip a rebuild.
-                dgvContacts.Tag = lblSelFolder2.Text
+                ' Records which folder selection the fixed-layout grid of all contacts was built
+                ' for. lblUpdate2_Click compares it to skip a rebuild. A grid that the caller fills
+                ' with fewer contacts (fill True) records none, so lblUpdate2_Click reloads it.
+                dgvContacts.Tag = IIf(fill, "", lblSelFolder2.Text)
             Else
                 Dim d As DataGridViewTextBoxColumn
                 Dim Int As Integer
@@ -375,7 +376,7 @@ Partial Public Class Contacts
             ' branch on.
             SelectiveFrame = True
             If dgvContacts.RowCount > 0 Then
-                If dgvContacts.Columns(4).Name <> "FullName" Then
+                If dgvContacts.Columns(3).Name <> "FullName" Then
                     dgvContacts.Tag = ""
                 End If
             End If
@@ -565,11 +566,11 @@ Partial Public Class Contacts
                 strRight = strRight & dgvContacts.Columns(int).Name & DELIMETER
             Next
             For int = 0 To dgvRight.Rows.Count - 1
-                If strRight.IndexOf(dgvRight.Item(0, int).Value & DELIMETER) > 0 Then
+                If strRight.IndexOf(dgvRight.Item(0, int).Value & DELIMETER) < 0 Then
                     Return True
                 End If
             Next
-            If Not dgvRight.Rows.Count = dgvContacts.Columns.Count - 7 Then Return True
+            If Not dgvRight.Rows.Count = dgvContacts.Columns.Count - 6 Then Return True
             Return False
         Catch ex As Exception
             Log.LogData(ex)

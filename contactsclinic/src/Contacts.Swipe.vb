@@ -19,6 +19,7 @@ Partial Public Class Contacts
                 frmemailid = New Emailid
                 frmemailid.Tabopt.SelectedIndex = 1
                 AddHandler frmemailid.FormClosed, AddressOf emailidformclosed
+                frmemailid.Show()
             Else
                 frmemailid.Tabopt.SelectedIndex = 1
                 frmemailid.Visible = True
@@ -152,7 +153,7 @@ Partial Public Class Contacts
     ''' <summary>
     ''' Saves each checked, countable row as a contact in pFolder unless its address is already
     ''' there. Either way the row is turned red and unchecked. The address lists are written by
-    ''' FinishAddingContacts on every exit except an exception.
+    ''' FinishAddingContacts on every exit, an exception's too.
     ''' </summary>
     Private Sub AddCheckedContacts(pFolder As Outlook.MAPIFolder, pUpdate As Boolean)
         Dim citem, sitem As Outlook.ContactItem
@@ -235,6 +236,7 @@ Partial Public Class Contacts
 
         Catch ex As System.Exception
             LogData(ex)
+            FinishAddingContacts(pUpdate)
         End Try
 
     End Sub
@@ -386,9 +388,9 @@ Partial Public Class Contacts
             If dgvSwiped.Rows.Count = 0 Then Exit Function
             dgvSwiped.Tag = "1"
 
-            ' An empty lblSelect.Tag means this click selects all rows. The tag is flipped
-            ' afterwards, so clicks alternate between select and deselect. Red rows keep their
-            ' state.
+            ' Rows arrive ticked, so an empty lblSelect.Tag means this click unticks all rows. The
+            ' tag is flipped afterwards, so clicks alternate between deselect and select. Red rows
+            ' keep their state.
             strtmp = IIf(lblSelect.Tag = "", "0", "1")
             For Each dr In dgvSwiped.Rows
 

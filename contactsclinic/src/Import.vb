@@ -498,9 +498,9 @@ Public Class Import
             For row = 0 To rcount
                 If mcancel Then
                     If MsgBox(row - 1 & " items are imported successfully! Are you sure to cancel process?", MsgBoxStyle.Question + MsgBoxStyle.DefaultButton2 + MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
-                        mcancel = False
                         lblProcess.Text = "Process cancelled !"
                         StoreMailids1(eTotal)
+                        mcancel = False
                         Exit Sub
                     End If
                     mcancel = False
