@@ -173,10 +173,11 @@ Public Class OptionsTests
         AddInHost.Pump(3000, Function() GSTRCONTS <> "")
         Assert.Equal(expected, Lines("SM009.dat"))
 
-        File.AppendAllText(Path.Combine(FILE_PATH, "SM009.dat"), vbCrLf & vbCrLf & "new@example.com" & vbCrLf)
+        File.AppendAllText(Path.Combine(FILE_PATH, "SM009.dat"), vbCrLf & vbCrLf & vbCrLf & vbCrLf & "new@example.com" & vbCrLf)
         GSTRCONTS = ""
         AddInHost.Restart()
         Assert.Equal(expected.Concat({"new@example.com"}), GSTRCONTS.Split({vbCrLf}, StringSplitOptions.RemoveEmptyEntries))
+        Assert.Equal("5", frmemailid.lblTotVal.Text)
         Assert.False(frmemailid.Visible)
     End Sub
 

@@ -441,10 +441,10 @@ Partial Public Class Emailid
             Dim result As String
             result = GetFileData(FILE_PATH & "\SM009.dat")
             If result <> "" Then
-                ' Pairs of line breaks are collapsed first; the second pass collapses any pair still
-                ' left.
-                result = Replace(result, vbCrLf & vbCrLf, vbCrLf)
-                result = Replace(result, vbCrLf & vbCrLf, vbCrLf)
+                ' Pairs of line breaks are collapsed until none is left, as LoadCacheIE does.
+                Do While InStr(result, vbCrLf & vbCrLf) > 0
+                    result = Replace(result, vbCrLf & vbCrLf, vbCrLf)
+                Loop
                 ' Trim removes only spaces, so a leading or trailing line break survives it and is
                 ' cut here.
                 If Mid(Trim(result), 1, 2) = vbCrLf Then
