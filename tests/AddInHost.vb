@@ -23,9 +23,7 @@ Public Class AddInHost
             mLast.App.ActiveExplorer().RaiseClose()
             mLast.AddIn.Stop()
         End If
-        For Each addIn As ThisAddIn In mAddIns
-            DirectCast(GetType(ThisAddIn).GetField("TmrBlink", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(addIn), Timer).Stop()
-        Next
+        mAddIns.ForEach(AddressOf StopBlink)
         mLast = Me
         Dim dir As String = Path.Combine(Path.GetTempPath(), "cc-test-" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(dir)
@@ -51,6 +49,11 @@ Public Class AddInHost
         mAddIns.Add(AddIn)
         AddIn.Start()
         Pump(200)
+    End Sub
+
+    ''' <summary>Ends an add-in's status blink (the trial's days caption, shown for about 9 s after its start).</summary>
+    Public Shared Sub StopBlink(ByVal pAddIn As ThisAddIn)
+        DirectCast(GetType(ThisAddIn).GetField("TmrBlink", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(pAddIn), Timer).Stop()
     End Sub
 
     ''' <summary>A later start of the add-in on the same options folder and mailbox.</summary>

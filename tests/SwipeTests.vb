@@ -46,6 +46,8 @@ Public Class SwipeTests
     <Fact>
     Public Sub SwipeMailsListsTheNewAddressesOfTheSelectedMailsUnderTheirGroups()
         Dim host = StartAndSelect({1, 2})
+        ' The start's trial blink would overwrite the swipe's caption at its next tick.
+        AddInHost.StopBlink(host.AddIn)
         host.Click("Swipe Mails")
         Assert.Equal({"AF From Field(1)", "AFS frank@new.com", "BT To Field(1)", "BTS george@new.com", "CC CC Field(1)", "CCS carol@new.com", "DM Mail Content(2)"}, Swiped().Take(7))
         Assert.Equal({"DMS dave@new.com", "DMS erin@new.com"}, Swiped().Skip(7).OrderBy(Function(s) s))
